@@ -92,6 +92,16 @@ Public Class Class式
                 Return 文字列1 <> 文字列2
             Case "⊇"
                 Return 文字列1.Contains(文字列2)
+            Case "⊆"
+                Return 文字列2.Contains(文字列1)
+        End Select
+        Dim 差 As Integer
+        If IsNumeric(文字列1) AndAlso IsNumeric(文字列2) Then 差 = Val(文字列1).CompareTo(Val(文字列2)) Else 差 = String.Compare(文字列1, 文字列2)
+        Select Case 比較記号
+            Case "<" : Return 差 < 0
+            Case ">" : Return 差 > 0
+            Case "≦" : Return 差 <= 0
+            Case "≧" : Return 差 >= 0
         End Select
         Return False
     End Function
@@ -104,15 +114,15 @@ Public Class Class式
 
     ''' <summary>
     ''' "+" and "-" are split before "*" and "/", which makes multiplication and division bind
-    ''' tighter.
+    ''' tighter. Each level splits at its last operator, so a chain applies left to right.
     ''' </summary>
     Private Function 数式(b式 As String) As Double
         Debug.Print("数式 b式=" & b式)
-        Dim mws As New SplitAny記号(b式, "+-")
+        Dim mws As New SplitAny記号(b式, "+-", True)
         If mws.区切りが在った = False Then
             Return 数式x(b式)
         Else
-            Dim 前半 As Double = 数式x(mws.前半)
+            Dim 前半 As Double = 数式(mws.前半)
             Dim 後半 As Double = 数式x(mws.後半)
             Select Case mws.区切記号
                 Case "+"
@@ -123,11 +133,11 @@ Public Class Class式
         End If
     End Function
     Private Function 数式x(b式 As String) As Double
-        Dim mws As New SplitAny記号(b式, "*/")
+        Dim mws As New SplitAny記号(b式, "*/", True)
         If mws.区切りが在った = False Then
             Return 数式項(b式)
         Else
-            Dim 前半 As Double = 数式項(mws.前半)
+            Dim 前半 As Double = 数式x(mws.前半)
             Dim 後半 As Double = 数式項(mws.後半)
             Select Case mws.区切記号
                 Case "*"

@@ -244,13 +244,13 @@ Public Class Form_Menu
     End Sub
 
     ''' <summary>
-    ''' Gives a position in ContextMenuStrip_Menu.Items, or -1 when nothing is highlighted.
+    ''' Gives the 項目List index of the highlighted item, or -1 when nothing is highlighted.
     ''' </summary>
     Private Sub Set選択index()
         With ContextMenuStrip_Menu
             For ix = 0 To .Items.Count - 1
                 If .Items(ix).Selected Then
-                    選択index = ix
+                    選択index = Val(Mid(.Items(ix).Name, 5))
                     Return
                 End If
             Next
@@ -724,7 +724,7 @@ Public Class Form_Menu
     End Sub
 
     Private Sub MenuFile作成(名 As String)
-        Dim path = SettingsFolder_Base & "\" & 名 & ".tsv"
+        Dim path = GetMenuFilePath(名)
         ' An existing file with that name is left untouched.
         If Not File.Exists(path) Then
             TextWriteUtf8(path, "")

@@ -308,6 +308,7 @@ Public Class Form設定マウス
             End If
         End If
 
+        AllShiftColor()
         Button設定登録.ForeColor = color
         Button設定登録.Text = msgtxt
         ' The register button is shown only when a message was set, so an empty msgtxt blocks
@@ -315,8 +316,6 @@ Public Class Form設定マウス
         Button設定登録.Visible = msgtxt <> ""
         Button_Msg.Text = btntxt
         Button_Msg.ForeColor = color
-
-        AllShiftColor()
     End Sub
 
     Private Sub ListBox定義リストの選択()
@@ -340,7 +339,7 @@ Public Class Form設定マウス
 
     Private Sub 複写()
         Dim obd As OptBotDrg = GetSelectedObd()
-        Dim s As String = 接頭語 & DA.Get行string(obd)
+        Dim s As String = 接頭語 & DA.Get行string(obd).TrimEnd(ControlChars.Cr, ControlChars.Lf)
         Clipboard.SetText(s)
     End Sub
     ''' <summary>
@@ -370,6 +369,8 @@ Public Class Form設定マウス
             選択による反映(obd, d)
         Else
             DA.追加(obd, r.S表示と機能)
+            ' As 設定登録 does, a gesture entry gets the plain entry of its button and modifiers.
+            If obd.GetDrg > 0 AndAlso Not DA.Exist(obd.GetOpt, obd.GetBot, 0) Then DA.SeKeyData(obd.GetOpt, obd.GetBot, 0, "", "", "")
             定義済リスト表示()
         End If
     End Sub

@@ -624,11 +624,11 @@ Module Module1
         Public 後半 As String = ""
         Public 区切記号 As Char = " "
         Public 区切りが在った As Boolean = False
-        Public Sub New(ByVal text As String, ByVal 区切候補 As String)
+        Public Sub New(ByVal text As String, ByVal 区切候補 As String, Optional ByVal 後から As Boolean = False)
 
             If text = "" Then Exit Sub
 
-            Dim i As Integer = text.IndexOfAny(区切候補.ToCharArray())
+            Dim i As Integer = If(後から, text.LastIndexOfAny(区切候補.ToCharArray()), text.IndexOfAny(区切候補.ToCharArray()))
             If i < 0 Then
                 区切りが在った = False
                 前半 = text
@@ -839,7 +839,7 @@ Module Module1
         With cb
             Select Case e.Button
                 Case MouseButtons.Middle
-                    .Text = "中"
+                    .Text = "㊥"
                 Case MouseButtons.XButton1 'サイドバックボタン
                     .Text = "①"
                 Case MouseButtons.XButton2  'サイドフォワードボタン

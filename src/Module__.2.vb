@@ -43,7 +43,7 @@ Module Module呼出
     End Sub
 
     Public Sub アプリクラス別呼び出し設定(設定名 As String)
-        呼び出し設定(CStr(設定種別_クラス), 設定名)
+        呼び出し設定(Get設定種別名(設定種別_クラス), 設定名)
     End Sub
 
 

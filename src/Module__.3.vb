@@ -143,7 +143,11 @@ Module Module実行
             ' The function symbol for the file's text comes from its file name, not from the
             ' caller.
             Dim f說明 As New C_機能file名解釈(path)
+            ' A menu file opens the menu that it is.
+            If f說明.機能記号 = "M" Then fileText = Getメニュー指示名(path)
             各種実行(f說明.機能記号, fileText)
+            ' The nested run has shown its log already.
+            ErrorLog = ""
         End Sub
 
         Private Sub Do語句貼付(送信語句 As String)
@@ -755,7 +759,7 @@ Module Module実行
         ''' <summary>
         ''' Gathers the block lines of a command. A line ending in "{" (after trailing spaces) opens
         ''' a block. Inner "{" lines nest, and the "}" at level 0 closes it. For "if x=1 {" / "
-        ''' send a" / "}", 主文 is "if x=1 " and the block is "  send a" plus a newline.
+        ''' send a" / "}", 主文 is "if x=1" and the block is "  send a" plus a newline.
         ''' </summary>
         Public Class 副文集計
             Public 集計した As Boolean = False
@@ -772,7 +776,7 @@ Module Module実行
                 If Not 集計中 Then
                     If right1 = "{" Then
                         集計中 = True
-                        主文 = Left(lin, Len(txt46) - 1)
+                        主文 = Left(lin, Len(txt46) - 1).Trim
                         集計文.Length = 0
                         括弧レベル = 0
                     Else
