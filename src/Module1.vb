@@ -54,6 +54,7 @@ Module Module1
         MakeFolder(SettingsFolder_KeyButton)
         MakeFolder(SettingsFolder_Base)
         MakeFolder(SettingsFolder_Launcher)
+        MakeFolder(SettingsFolder_LauncherButtonDef)
         MakeFolder(SettingsFolder_DimSave)
         ' Runs only after the folders exist, so reading finds its paths in place.
         Ks_ReadAll()
