@@ -75,7 +75,7 @@ Partial Class Formメニュー設定
         Me.Button上へ.BackColor = System.Drawing.Color.Gainsboro
         Me.Button上へ.Location = New System.Drawing.Point(20, 466)
         Me.Button上へ.Name = "Button上へ"
-        Me.Button上へ.Size = New System.Drawing.Size(120, 48)
+        Me.Button上へ.Size = New System.Drawing.Size(120, 52)
         Me.Button上へ.TabIndex = 2
         Me.Button上へ.Text = "▲ 上へ"
         Me.Button上へ.UseVisualStyleBackColor = False
@@ -86,7 +86,7 @@ Partial Class Formメニュー設定
         Me.Button下へ.BackColor = System.Drawing.Color.Gainsboro
         Me.Button下へ.Location = New System.Drawing.Point(150, 466)
         Me.Button下へ.Name = "Button下へ"
-        Me.Button下へ.Size = New System.Drawing.Size(120, 48)
+        Me.Button下へ.Size = New System.Drawing.Size(120, 52)
         Me.Button下へ.TabIndex = 3
         Me.Button下へ.Text = "▼ 下へ"
         Me.Button下へ.UseVisualStyleBackColor = False
@@ -97,7 +97,7 @@ Partial Class Formメニュー設定
         Me.Button削除.BackColor = System.Drawing.Color.Gainsboro
         Me.Button削除.Location = New System.Drawing.Point(280, 466)
         Me.Button削除.Name = "Button削除"
-        Me.Button削除.Size = New System.Drawing.Size(120, 48)
+        Me.Button削除.Size = New System.Drawing.Size(120, 52)
         Me.Button削除.TabIndex = 4
         Me.Button削除.Text = "削除"
         Me.Button削除.UseVisualStyleBackColor = False
@@ -172,9 +172,9 @@ Partial Class Formメニュー設定
         'Buttonキーコード入力
         '
         Me.Buttonキーコード入力.BackColor = System.Drawing.Color.Gainsboro
-        Me.Buttonキーコード入力.Location = New System.Drawing.Point(570, 590)
+        Me.Buttonキーコード入力.Location = New System.Drawing.Point(570, 588)
         Me.Buttonキーコード入力.Name = "Buttonキーコード入力"
-        Me.Buttonキーコード入力.Size = New System.Drawing.Size(150, 48)
+        Me.Buttonキーコード入力.Size = New System.Drawing.Size(150, 52)
         Me.Buttonキーコード入力.TabIndex = 12
         Me.Buttonキーコード入力.Text = "キー入力"
         Me.Buttonキーコード入力.UseVisualStyleBackColor = False
@@ -183,9 +183,9 @@ Partial Class Formメニュー設定
         'Button機能編集
         '
         Me.Button機能編集.BackColor = System.Drawing.Color.Gainsboro
-        Me.Button機能編集.Location = New System.Drawing.Point(570, 590)
+        Me.Button機能編集.Location = New System.Drawing.Point(570, 588)
         Me.Button機能編集.Name = "Button機能編集"
-        Me.Button機能編集.Size = New System.Drawing.Size(150, 48)
+        Me.Button機能編集.Size = New System.Drawing.Size(150, 52)
         Me.Button機能編集.TabIndex = 13
         Me.Button機能編集.Text = "編集"
         Me.Button機能編集.UseVisualStyleBackColor = False
@@ -194,9 +194,9 @@ Partial Class Formメニュー設定
         'Buttonリンク変更
         '
         Me.Buttonリンク変更.BackColor = System.Drawing.Color.Gainsboro
-        Me.Buttonリンク変更.Location = New System.Drawing.Point(730, 590)
+        Me.Buttonリンク変更.Location = New System.Drawing.Point(730, 588)
         Me.Buttonリンク変更.Name = "Buttonリンク変更"
-        Me.Buttonリンク変更.Size = New System.Drawing.Size(150, 48)
+        Me.Buttonリンク変更.Size = New System.Drawing.Size(150, 52)
         Me.Buttonリンク変更.TabIndex = 14
         Me.Buttonリンク変更.Text = "参照"
         Me.Buttonリンク変更.UseVisualStyleBackColor = False
