@@ -22,7 +22,7 @@ Module Module_Menu処理
             With FormKey名入力
                 .Owner = MeForm
                 .対象TextBox = TextBox機能設定
-                .CallBackWhenClose = AddressOf キー機能入力補助End
+                .CallBackWhenClose = Sub(s) キー機能入力補助End()
             End With
         End If
         FormKey名入力.Show()
@@ -44,6 +44,8 @@ Module Module_Menu処理
         Public 機能文字列 As String = "" '機能内容
         Public 条件式 As String = "" ' 条件式
 
+        Public Sub New()
+        End Sub
         Public Sub New(lin As String)
             If lin = "" Then Exit Sub
             ' TrimEnd also drops trailing empty tabs, so the count checks below must tolerate
