@@ -114,12 +114,17 @@ Public Module Win32API
         Try
             ' Mono's windows carry no process id, so our own windows are found as controls.
             If Control.FromChildHandle(hWnd) IsNot Nothing Then Return Process.GetCurrentProcess.ProcessName
-            Dim pid As Integer = 0
-            GetWindowThreadProcessId(hWnd, pid)
-            Return Process.GetProcessById(pid).ProcessName
+            Return Processを取得する(hWnd).ProcessName
         Catch ex As Exception
             Return ""
         End Try
+    End Function
+
+    ''' <summary>The process owning hWnd; throws when there is none.</summary>
+    Private Function Processを取得する(ByVal hWnd As IntPtr) As Process
+        Dim pid As Integer = 0
+        GetWindowThreadProcessId(hWnd, pid)
+        Return Process.GetProcessById(pid)
     End Function
 
     Public Function マウス位置のhWnd() As IntPtr
@@ -186,9 +191,7 @@ Public Module Win32API
     ''' <summary>The form takes the icon of the program owning hWnd; on failure it keeps its own.</summary>
     Public Sub SetIcon(ByVal fm As Form, ByVal hWnd As IntPtr)
         Try
-            Dim pid As Integer = 0
-            GetWindowThreadProcessId(hWnd, pid)
-            fm.Icon = Icon.ExtractAssociatedIcon(Process.GetProcessById(pid).MainModule.FileName)
+            fm.Icon = Icon.ExtractAssociatedIcon(Processを取得する(hWnd).MainModule.FileName)
         Catch ex As Exception
         End Try
     End Sub
