@@ -763,14 +763,9 @@ static int xi_opcode = -1; /* -1 not asked yet, 0 no XInput 2 */
 static BOOL xi_ready(void)
 {
     if (xi_opcode < 0) {
-        int event, error, major = 2, minor = 0;
-        xi_opcode = 0;
-        if (XQueryExtension(dpy, "XInputExtension", &xi_opcode, &event, &error) &&
-            XIQueryVersion(dpy, &major, &minor) == Success) {
-            /* xi_opcode stays set */
-        } else {
-            xi_opcode = 0;
-        }
+        int opcode, event, error, major = 2, minor = 0;
+        xi_opcode = XQueryExtension(dpy, "XInputExtension", &opcode, &event, &error) &&
+                    XIQueryVersion(dpy, &major, &minor) == Success ? opcode : 0;
     }
     return xi_opcode > 0;
 }
