@@ -1,5 +1,5 @@
 #!/bin/sh
-# Builds the stand-ins in stubs/: the user32/kernel32 library on the X display with
+# Builds the program (src/) and the stand-ins in stubs/: the user32/kernel32 library on the X display with
 # the names Mono looks for, the mouse hook's pump and Explorer's COM types.
 # Needs gcc, libx11-dev, libxi-dev, libxtst-dev, libxres-dev and the dotnet SDK.
 set -e
@@ -10,3 +10,4 @@ ln -sf libuser32.so libUser32.so
 cd "$here"
 dotnet build HookPump/HookPump.vbproj
 dotnet build Explorer/Explorer.vbproj
+dotnet build ../src/Mouset.vbproj

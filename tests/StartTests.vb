@@ -3,6 +3,7 @@ Public Class StartTests
     Public Sub 設定フォルダを作りマウス設定を読む()
         Dim f = Path.Combine(Path.GetTempPath(), "mouset-test-" & Guid.NewGuid().ToString("N"))
         Directory.CreateDirectory(f)
+        起動する()
         SettingFolder_設定(f)
         For Each sub名 In {"KeyButton", "Base", "DimSave"}
             Assert.True(Directory.Exists(Path.Combine(f, sub名)), sub名)

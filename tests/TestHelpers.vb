@@ -1,8 +1,19 @@
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 
 Public Module TestHelpers
+    ''' <summary>
+    ''' Starts the program its own way once: Form1 loads (settings, FmPop, FmDrg, the mouse hook).
+    ''' The settings window that a first start opens is closed again.
+    ''' </summary>
+    Public Sub 起動する()
+        If Form1.IsHandleCreated Then Return
+        Form1.Show()
+        If FM設定呼出_isOpen Then FM設定呼出.Close()
+    End Sub
+
     ''' <summary>A new empty settings folder, made the program's settings folder.</summary>
     Public Function 新しい設定フォルダ() As String
+        起動する()
         Dim f = Path.Combine(Path.GetTempPath(), "mouset-test-" & Guid.NewGuid().ToString("N"))
         Directory.CreateDirectory(f)
         SettingFolder_設定(f)
@@ -18,3 +29,25 @@ Public Module TestHelpers
         Loop
     End Sub
 End Module
+
+''' <summary>Closes each message box that the program shows and keeps its text.</summary>
+Public Class 箱見張り
+    Implements IDisposable
+    Public ReadOnly 文 As New List(Of String)
+    Private WithEvents 時計 As New Timer With {.Interval = 50}
+
+    Public Sub New()
+        時計.Start()
+    End Sub
+
+    Private Sub 時計_Tick(sender As Object, e As EventArgs) Handles 時計.Tick
+        For Each f In Application.OpenForms.OfType(Of Form_MsgBox).ToList()
+            文.Add(f.TextboxMsg.Text)
+            f.Close()
+        Next
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        時計.Stop()
+    End Sub
+End Class
