@@ -3,7 +3,10 @@ Public Class ScriptTests
     Private Function 実行して読む(script As String) As String
         Dim f = 新しい設定フォルダ()
         Dim outPath = Path.Combine(f, "out.txt")
-        機能指定実行("E", script.Replace("OUT", outPath), IntPtr.Zero, "test")
+        Using 箱 As New 箱見張り
+            機能指定実行("E", script.Replace("OUT", outPath), IntPtr.Zero, "test")
+            Assert.Empty(箱.文)
+        End Using
         Return If(File.Exists(outPath), File.ReadAllText(outPath), "(none)")
     End Function
 
@@ -20,7 +23,7 @@ Public Class ScriptTests
             "    out=out;?row",
             "  }",
             "}",
-            "call add",
+            "call ""add""",
             "write out,""OUT""",
             ":add",
             "out=out;""!"""})

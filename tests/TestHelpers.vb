@@ -6,8 +6,9 @@ Public Module TestHelpers
     ''' The settings window that a first start opens is closed again.
     ''' </summary>
     Public Sub 起動する()
-        If Form1.IsHandleCreated Then Return
-        Form1.Show()
+        Dim 起動form = Mouset.My.MyProject.Forms.Form1
+        If 起動form.IsHandleCreated Then Return
+        起動form.Show()
         If FM設定呼出_isOpen Then FM設定呼出.Close()
     End Sub
 
