@@ -31,6 +31,17 @@ Public Class ScriptTests
     End Sub
 
     <Fact>
+    Public Sub F_E_utf8ファイルを実行する()
+        Dim f = 新しい設定フォルダ()
+        Dim outPath = Path.Combine(f, "out.txt")
+        File.WriteAllText(Path.Combine(f, "Base", "w.E.utf8"), "write ""done"",""" & outPath & """")
+        Using 箱 As New 箱見張り
+            機能指定実行("F", "w.E.utf8", IntPtr.Zero, "test")
+        End Using
+        Assert.Equal("done", File.ReadAllText(outPath))
+    End Sub
+
+    <Fact>
     Public Sub 数式と比較の規則()
         Dim 式 As New Class式(New C実行環境(IntPtr.Zero, "test"))
         Assert.Equal("6", 式.文字列式("#1+2+3"))
