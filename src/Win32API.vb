@@ -32,6 +32,10 @@ Public Module Win32API
     End Function
 
     <DllImport("user32.dll")>
+    Public Function SetWindowRgn(ByVal hWnd As IntPtr, ByVal hRgn As IntPtr, ByVal bRedraw As Boolean) As Integer
+    End Function
+
+    <DllImport("user32.dll")>
     Public Function SetForegroundWindow(ByVal hWnd As IntPtr) As Boolean
     End Function
 
@@ -184,6 +188,9 @@ Public Module Win32API
             Dim 旧枠 As Region = .Region
             .Region = 枠
             If 旧枠 IsNot Nothing Then 旧枠.Dispose()
+            Using g As Graphics = .CreateGraphics()
+                SetWindowRgn(.Handle, 枠.GetHrgn(g), True)
+            End Using
             .Visible = True
         End With
     End Sub

@@ -19,6 +19,7 @@
 #include <X11/XF86keysym.h>
 #include <X11/extensions/XInput2.h>
 #include <X11/extensions/XRes.h>
+#include <X11/extensions/shape.h>
 #include <X11/extensions/XTest.h>
 #include <dlfcn.h>
 #include <limits.h>
@@ -438,6 +439,44 @@ EXPORT BOOL SetWindowPos(intptr_t hWnd, intptr_t hWndInsertAfter, int32_t X, int
     }
     XSync(dpy, False);
     return last_error == 0;
+}
+
+/* SetWindowRgn: the region's rectangles become the X shape of the window's top-level,
+ * so only they are drawn and take clicks. Under Mono a Region's handle (Region.GetHrgn)
+ * is a GDI+ region, read here through libgdiplus's flat API. */
+typedef struct { int32_t X, Y, Width, Height; } GpRect;
+EXPORT BOOL SetWindowRgn(intptr_t hWnd, void *hRgn, BOOL bRedraw)
+{
+    int (*create_matrix)(void **) = dlsym(RTLD_DEFAULT, "GdipCreateMatrix");
+    int (*delete_matrix)(void *) = dlsym(RTLD_DEFAULT, "GdipDeleteMatrix");
+    int (*scans_count)(void *, uint32_t *, void *) = dlsym(RTLD_DEFAULT, "GdipGetRegionScansCount");
+    int (*scans)(void *, GpRect *, int32_t *, void *) = dlsym(RTLD_DEFAULT, "GdipGetRegionScansI");
+    void *matrix = NULL;
+    uint32_t count = 0;
+    int32_t n = 0;
+    (void)bRedraw;
+    if (!display() || !hWnd || !hRgn || !create_matrix || !scans_count || !scans)
+        return 0;
+    Window w = top_level((Window)hWnd);
+    if (w == None || create_matrix(&matrix) != 0)
+        return 0;
+    GpRect *rects = NULL;
+    if (scans_count(hRgn, &count, matrix) == 0 && (rects = calloc(count + 1, sizeof *rects)))
+        scans(hRgn, rects, &n, matrix);
+    delete_matrix(matrix);
+    XRectangle *xr = calloc((size_t)n + 1, sizeof *xr);
+    for (int32_t i = 0; xr && i < n; i++) {
+        xr[i].x = (short)rects[i].X;
+        xr[i].y = (short)rects[i].Y;
+        xr[i].width = (unsigned short)rects[i].Width;
+        xr[i].height = (unsigned short)rects[i].Height;
+    }
+    if (xr)
+        XShapeCombineRectangles(dpy, w, ShapeBounding, 0, 0, xr, n, ShapeSet, Unsorted);
+    XSync(dpy, False);
+    free(rects);
+    free(xr);
+    return xr != NULL;
 }
 
 static BOOL has_maximized_state(Window w)
