@@ -20,7 +20,7 @@ Public Class Formランチャ設定
                 If 定義名 = ボタン定義 Then index = i
                 .Items.Add(定義名 & " " & Get説明(定義名))
             Next
-            .SelectedIndex = index
+            If files.Length > 0 Then .SelectedIndex = index
         End With
     End Sub
 

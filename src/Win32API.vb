@@ -185,6 +185,8 @@ Public Module Win32API
             .Region = 枠
             If 旧枠 IsNot Nothing Then 旧枠.Dispose()
             .Visible = True
+            ' Windows keeps owned windows, such as a launcher, above their owner.
+            For Each f In .OwnedForms : f.BringToFront() : Next
         End With
     End Sub
 
