@@ -192,6 +192,8 @@ Public Module Win32API
                 SetWindowRgn(.Handle, 枠.GetHrgn(g), True)
             End Using
             .Visible = True
+            ' Windows keeps owned windows, such as a launcher, above their owner.
+            For Each f In .OwnedForms : f.BringToFront() : Next
         End With
     End Sub
 
