@@ -16,6 +16,8 @@ Public Class Formメニュー設定
         Label定義名.Text = Getメニュー指示名(定義名filePath)
 
         ReadMenuData()
+        ' The callers place it beside their own window, which may push it off the screen.
+        Formを画面内に収める(Me)
         ComboBox機能種別.SelectedIndex = 記号toIx(機能記号_キーコード送信)
         ' The file may have changed since the caller counted its rows, so an index past the end
         ' selects nothing.
