@@ -83,6 +83,7 @@ Public Class Form_Menu
     Private Sub Form_Menu_Shown(sender As Object, e As EventArgs) Handles MyBase.Shown
         ' Centre of the first row: a 300 px wide form with 24 px rows puts the cursor 150 px right
         ' and 12 px down from the strip's top-left.
+        ContextMenuStrip_Menu.BringToFront()
         Dim 中心 = ContextMenuStrip_Menu.Location + New Size(Width * 0.5, 行の高さ() * 0.5)
         マウスカーソル位置指定(中心)
     End Sub
@@ -93,6 +94,9 @@ Public Class Form_Menu
         If Not Modal Then
             Form1.Visible = False
         End If
+        ' Mono's ContextMenuStrip(IContainer) does not join components, so the strip, shown with
+        ' AutoClose off, would outlive the form.
+        ContextMenuStrip_Menu.Dispose()
     End Sub
 
 
@@ -143,6 +147,8 @@ Public Class Form_Menu
         Dim rc = RectangleToScreen(New Rectangle(0, 0, 0, 0))
 
         With ContextMenuStrip_Menu
+            ' Mono sizes the strip only when it is laid out.
+            .PerformLayout()
             ClientSize = .Size
             .Show(rc.Location)
         End With
