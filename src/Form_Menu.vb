@@ -81,9 +81,10 @@ Public Class Form_Menu
     End Sub
 
     Private Sub Form_Menu_Shown(sender As Object, e As EventArgs) Handles MyBase.Shown
+        ' Under Mono the form, shown after its strip, would cover it.
+        ContextMenuStrip_Menu.BringToFront()
         ' Centre of the first row: a 300 px wide form with 24 px rows puts the cursor 150 px right
         ' and 12 px down from the strip's top-left.
-        ContextMenuStrip_Menu.BringToFront()
         Dim 中心 = ContextMenuStrip_Menu.Location + New Size(Width * 0.5, 行の高さ() * 0.5)
         マウスカーソル位置指定(中心)
     End Sub
