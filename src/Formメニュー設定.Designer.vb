@@ -302,7 +302,6 @@ Partial Class Formメニュー設定
         Me.Controls.Add(Me.Button上へ)
         Me.Controls.Add(Me.ListBox項目リスト)
         Me.Controls.Add(Me.Label定義名)
-        Me.Font = New System.Drawing.Font("Meiryo UI", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
         Me.MaximizeBox = False
         Me.MinimizeBox = False
         Me.Name = "Formメニュー設定"
