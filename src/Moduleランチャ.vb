@@ -7,7 +7,7 @@ Module Moduleランチャ
     ''' launcher root. Spaces and line breaks around the text are dropped.
     ''' </summary>
     Public Function GetLauncherFolderPath(text As String) As String
-        Return Path.Combine(SettingsFolder_Launcher, text.Trim())
+        Return Path.Combine(SettingsFolder_Launcher, Trim(text))
     End Function
 
     ''' <summary>
