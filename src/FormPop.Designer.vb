@@ -60,7 +60,6 @@ Partial Class FormPop
         Me.MaximizeBox = False
         Me.MinimizeBox = False
         Me.Name = "FormPop"
-        Me.ShowIcon = False
         Me.ShowInTaskbar = False
         Me.SizeGripStyle = System.Windows.Forms.SizeGripStyle.Hide
         Me.TopMost = True

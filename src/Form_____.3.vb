@@ -773,7 +773,8 @@ Public Class Form設定マウス
     End Sub
 
     Private Sub 更新依頼()
-        Button設定登録.Visible = True
+        ' An edit shows the register button again, but never for 登録禁止 (＊ with the plain left button).
+        Button設定登録.Visible = Not (設定名 = "＊" AndAlso Shit類CheckedToInt() = 0 AndAlso ComboBoxボタン.SelectedIndex = 2 AndAlso ComboBoxジェスチャー.SelectedIndex = 0)
     End Sub
 
     '   Help
