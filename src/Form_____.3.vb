@@ -62,12 +62,12 @@ Public Class Form設定マウス
     End Sub
 
     Private Sub 定義済リスト表示()
-        ' 設定リスト is the same List instance every time. Clearing DataSource first makes the ListBox
-        ' read the refilled list again.
+        ' A new List each time, so the ListBox binds afresh; under Mono, a reused List emptied by the
+        ' last delete kept its old position and selecting it threw.
         ListBox定義リスト.DataSource = Nothing
 
         Dim obds As OptBotDrg() = DA.GetOBDs
-        設定リスト.Clear()
+        設定リスト = New List(Of Module呼出.ListBox設定定義)()
         For Each obd As OptBotDrg In obds
             Dim action As ListBox設定定義
             action = New ListBox設定定義

@@ -163,8 +163,9 @@ Module Module実行
             SetForegroundWindow(実行hWnd)
             Threading.Thread.Sleep(5)
             SedKeyInputs("CTRL+V")
-            ' The wait lets the target read the clipboard before the old text is put back.
-            Threading.Thread.Sleep(100)
+            ' The wait lets the target read the clipboard before the old text is put back. Events run
+            ' meanwhile: under X the clipboard's owner answers the target's request from its own loop.
+            時間待ち("0.1")
 
             If saveClip = "" Then Exit Sub
             Try

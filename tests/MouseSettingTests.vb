@@ -1,0 +1,39 @@
+''' <summary>Form設定マウス for all programs (＊): what its register and paste buttons let into the setting.</summary>
+Public Class MouseSettingTests
+    <Fact>
+    Public Sub 左ボタン単独は登録できず_方向の貼付けは文そのままで中央も付く()
+        Dim f = 新しい設定フォルダ()
+        Dim kbFile = Path.Combine(f, "KeyButton", "＊.utf8")
+        Dim 方向行 = "Shift+右" & vbTab & "▲" & vbTab & "上" & vbTab & "E a⏎" & ChrW(31) & "b"
+        File.WriteAllText(kbFile, 方向行 & vbCrLf, Text.Encoding.UTF8)
+        SettingFolder_設定(f)
+        共通呼び出し設定()
+        Dim fm = Application.OpenForms.OfType(Of Form設定マウス).Single()
+        Dim kb = Ks_Getアプリ別機能("＊")
+
+        ' Copy and paste of the direction entry: no CRLF at the end, and the empty centre entry comes back with it.
+        fm.ListBox定義リスト.SelectedIndex = 0
+        fm.Button_複写.PerformClick()
+        Assert.EndsWith("E a⏎" & ChrW(31) & "b", Clipboard.GetText())
+        fm.Button削除.PerformClick()
+        Assert.False(kb.Exist(1, 0, 1))
+        fm.Button貼付.PerformClick()
+        Assert.Equal("a" & vbCrLf & "b", kb.GetD(1, 0, 1).機能文字列)
+        Assert.True(kb.Exist(1, 0, 0))
+
+        ' The plain left button stays unregistrable for ＊, even after the popup text is edited.
+        fm.ListBox定義リスト.SelectedIndex = -1
+        fm.ComboBoxボタン.SelectedIndex = 2
+        fm.CheckBox_Shift.Checked = False
+        fm.TextBoxポップ表示.Text = "x"
+        Assert.False(fm.Button設定登録.Visible)
+        fm.Button設定登録.PerformClick()
+        Assert.False(kb.Exist(0, 2, 0))
+
+        fm.Close()
+        Dim saved = File.ReadAllText(kbFile)
+        Assert.Contains(方向行 & vbCrLf, saved)
+        Assert.Contains("Shift+右" & vbTab & vbTab & vbTab & " " & vbCrLf, saved)
+        Assert.DoesNotContain("左", saved)
+    End Sub
+End Class
