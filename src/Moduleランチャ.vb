@@ -7,7 +7,7 @@ Module Moduleランチャ
     ''' launcher root. Spaces and line breaks around the text are dropped.
     ''' </summary>
     Public Function GetLauncherFolderPath(text As String) As String
-        Return Path.Combine(SettingsFolder_Launcher, Trim(text))
+        Return Path.Combine(SettingsFolder_Launcher, If(text, "").Trim())
     End Function
 
     ''' <summary>
