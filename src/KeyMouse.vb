@@ -121,13 +121,18 @@ Module Moduleキーマウス
 
 #Region "時間待ち"
     ''' <summary>
-    ''' Waits 秒 seconds ("1.5"; "" or text waits nothing) while the windows keep working.
+    ''' Waits 秒 seconds ("1.5"; "" or text waits nothing) in the countdown window Form_待ち, whose
+    ''' Stop button ends the wait early.
     ''' </summary>
     Public Sub 時間待ち(秒 As String)
-        待つ(Val(秒) * 1000)
+        If Val(秒) <= 0 Then Exit Sub
+        Using f As New Form_待ち With {.指定秒 = Val(秒)}
+            f.ShowDialog()
+        End Using
     End Sub
 
-    Private Sub 待つ(ms As Double)
+    ''' <summary>Waits ms milliseconds while the windows keep working.</summary>
+    Public Sub 待つ(ms As Double)
         Dim 終了 As DateTime = Now.AddMilliseconds(ms)
         Do While Now < 終了
             Application.DoEvents()

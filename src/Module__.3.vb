@@ -165,7 +165,7 @@ Module Module実行
             SedKeyInputs("CTRL+V")
             ' The wait lets the target read the clipboard before the old text is put back. Events run
             ' meanwhile: under X the clipboard's owner answers the target's request from its own loop.
-            時間待ち("0.1")
+            待つ(100)
 
             If saveClip = "" Then Exit Sub
             Try
