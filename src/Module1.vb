@@ -617,7 +617,7 @@ Module Module1
     End Function
 
     ''' <summary>
-    ''' Splits at the first character that appears in 区切候補. "a=b:c" with "=:" gives 前半 "a", 後半 "b:c"
+    ''' Splits at the first (with 後から, the last) character that appears in 区切候補. "a=b:c" with "=:" gives 前半 "a", 後半 "b:c"
     ''' and 区切記号 "=". Empty text keeps every default.
     ''' </summary>
     Public Class SplitAny記号
