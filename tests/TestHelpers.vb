@@ -21,14 +21,6 @@ Public Module TestHelpers
         Return f
     End Function
 
-    ''' <summary>Lets the forms' timers and events run for the given time.</summary>
-    Public Sub 待つ(ms As Integer)
-        Dim t = DateTime.Now.AddMilliseconds(ms)
-        Do While DateTime.Now < t
-            Application.DoEvents()
-            Threading.Thread.Sleep(10)
-        Loop
-    End Sub
 End Module
 
 ''' <summary>Closes each message box that the program shows and keeps its text.</summary>
