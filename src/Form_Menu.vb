@@ -96,8 +96,8 @@ Public Class Form_Menu
             Form1.Visible = False
         End If
         ' Mono's ContextMenuStrip(IContainer) does not join components, so the strip, shown with
-        ' AutoClose off, would outlive the form.
-        ContextMenuStrip_Menu.Dispose()
+        ' AutoClose off, would outlive the form. Closed, not disposed: Mono may still send it keys.
+        ContextMenuStrip_Menu.Close()
     End Sub
 
 
@@ -217,6 +217,12 @@ Public Class Form_Menu
     End Sub
 
     Private Sub Form_Menu_KeyDown(sender As Object, e As KeyEventArgs) Handles Me.KeyDown
+    End Sub
+
+    Private Sub ContextMenuStrip_Menu_PreviewKeyDown(sender As Object, e As PreviewKeyDownEventArgs) Handles ContextMenuStrip_Menu.PreviewKeyDown
+        ' Under Mono the shown strip takes the keys, and the form gets no KeyUp. It takes them while a
+        ' dialog of this menu is open too (Form状態_push stops Timer1), until that dialog is clicked.
+        If Timer1.Enabled Then Form_Menu_KeyUp(sender, New KeyEventArgs(e.KeyData))
     End Sub
 
     Private Sub Form_Menu_KeyUp(sender As Object, e As KeyEventArgs) Handles Me.KeyUp
@@ -559,6 +565,8 @@ Public Class Form_Menu
         Timer1.Start()
 
         選択色保持.戻す()
+        ' Under Mono the strip hides itself on a mouse-up over a row, even with AutoClose off.
+        ContextMenuStrip_Menu.Show(PointToScreen(Point.Empty))
     End Sub
 
     Private Sub 選択色保持_色付()
@@ -590,6 +598,7 @@ Public Class Form_Menu
     Private Sub ContextMenuStrip右クリック_Closed(sender As Object, e As ToolStripDropDownClosedEventArgs) Handles ContextMenuStrip右クリック.Closed
         右menuOpened = False
         選択色保持.戻す()
+        ContextMenuStrip_Menu.Show(PointToScreen(Point.Empty))
     End Sub
 
     Private Sub 基本設定()

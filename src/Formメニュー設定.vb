@@ -76,6 +76,8 @@ Public Class Formメニュー設定
             ' -1 leaves no row selected.
             .SelectedIndex = 選択ix
         End With
+        ' An index that does not change raises no SelectedIndexChanged, yet the row buttons must follow it.
+        ListBox項目リスト_SelectedIndexChanged(Nothing, EventArgs.Empty)
     End Sub
 
     Private Sub ListBox項目リスト_DrawItem(sender As Object, e As DrawItemEventArgs) Handles ListBox項目リスト.DrawItem

@@ -18,6 +18,10 @@ Public Class MenuEditorTests
             Next
             ed.ListBox項目リスト.SelectedIndex = 1
             ed.Button上へ.PerformClick()
+            ' A deleted row leaves none selected, and the buttons that act on one go.
+            ed.Button追加.PerformClick()
+            ed.Button削除.PerformClick()
+            Assert.False(ed.Button削除.Visible OrElse ed.Button更新.Visible OrElse ed.Button下へ.Visible)
             ed.Button保存.PerformClick()
             ed.Close()
 

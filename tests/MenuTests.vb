@@ -25,7 +25,8 @@ Public Class MenuTests
         Dim outPath = Path.Combine(f, "out.txt")
         Using 箱 As New 箱見張り
             Dim menu = メニューを開く(f, {"A" & vbTab & "run" & vbTab & "E write ""ran"",""" & outPath & """" & vbTab})
-            発生(menu, "OnKeyUp", New KeyEventArgs(Keys.A))
+            ' Under Mono the shown strip takes the keys.
+            発生(menu.ContextMenuStrip_Menu, "OnPreviewKeyDown", New PreviewKeyDownEventArgs(Keys.A))
             Assert.True(menu.IsDisposed)
             Assert.Empty(箱.文)
         End Using
