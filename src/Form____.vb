@@ -1687,7 +1687,7 @@ Public Class Formランチャ
         Dim f = GetFilename(選択ix)
         Dim path As String = GetPngFile(f)
         If path <> "" Then
-            My.Computer.FileSystem.DeleteFile(path, FileIO.UIOption.OnlyErrorDialogs, FileIO.RecycleOption.SendToRecycleBin)
+            My.Computer.FileSystem.DeleteFile(path, FileIO.UIOption.OnlyErrorDialogs, FileIO.RecycleOption.SendToRecycleBin, FileIO.UICancelOption.ThrowException)
             SetMenuButton(選択ix)
         End If
     End Sub
@@ -1759,7 +1759,8 @@ Public Class Formランチャ
             Else
                 My.Computer.FileSystem.DeleteFile(path,
                                                   FileIO.UIOption.OnlyErrorDialogs,
-                                                  FileIO.RecycleOption.SendToRecycleBin)
+                                                  FileIO.RecycleOption.SendToRecycleBin,
+                                                  FileIO.UICancelOption.ThrowException)
             End If
         Catch ex As Exception
             BeepMsg(ex.Message, "DeleteErr")
@@ -1780,9 +1781,9 @@ Public Class Formランチャ
     Private Sub クリップFile切り取り()
         Dim path = Get選択_path()
         If path = "" Then Exit Sub
-        Dim ff(0) As String
-        ff(0) = path
-        Dim doobj As IDataObject = New DataObject(DataFormats.FileDrop, ff)
+        Dim doobj As New DataObject
+        ' A StringCollection, which Mono's GetFileDropList reads back and Windows stores as a file list.
+        doobj.SetFileDropList(New Collections.Specialized.StringCollection From {path})
         Dim bt() As Byte = {2, 0, 0, 0}
         Dim ms = New MemoryStream(bt)
         doobj.SetData("Preferred DropEffect", ms)

@@ -435,7 +435,7 @@ Public Class Form設定マウス
 
         Dim 表示 As String = TextBoxポップ表示.Text
         Dim 機能記号 As String = 機能種別のselected記号()
-        Dim 機能名 As String = TextBox機能設定.Text
+        Dim 機能名 As String = 改行をCrLfに(TextBox機能設定.Text)
 
         Dim d As S表示と機能 = New S表示と機能(表示, 機能記号, 機能名)
         Dim obd As OptBotDrg = New OptBotDrg(opt, bot, drg)

@@ -42,7 +42,7 @@ Public Class Form_文章入力
     Private Sub SaveClose()
         ' With an empty Path nothing is written, but the result is still OK, so the caller can
         ' read the text itself.
-        If Path <> "" Then TextWriteUtf8(Path, TextBox文章.Text)
+        If Path <> "" Then TextWriteUtf8(Path, 改行をCrLfに(TextBox文章.Text))
         DialogResult = DialogResult.OK
         Close()
     End Sub

@@ -158,7 +158,7 @@ Module Module1
             ' Goes to the Recycle Bin rather than being deleted outright. A missing file does
             ' nothing.
             My.Computer.FileSystem.DeleteFile(path,
-            FileIO.UIOption.OnlyErrorDialogs, FileIO.RecycleOption.SendToRecycleBin)
+            FileIO.UIOption.OnlyErrorDialogs, FileIO.RecycleOption.SendToRecycleBin, FileIO.UICancelOption.ThrowException)
         Catch ex As Exception
             MessageBox.Show(ex.Message, "DeleteFile", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try

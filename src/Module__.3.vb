@@ -161,7 +161,8 @@ Module Module実行
                 MsgBox(ex.Message)
             End Try
             SetForegroundWindow(実行hWnd)
-            Threading.Thread.Sleep(5)
+            ' Events run, so the request that makes the program the clipboard's owner goes out first.
+            待つ(5)
             SedKeyInputs("CTRL+V")
             ' The wait lets the target read the clipboard before the old text is put back. Events run
             ' meanwhile: under X the clipboard's owner answers the target's request from its own loop.
@@ -602,7 +603,7 @@ Module Module実行
             Try
                 ' AllDialogs shows the Windows progress and confirmation dialogs. Cancelling there
                 ' throws, and the run stops.
-                My.Computer.FileSystem.CopyFile(元path, 先path, FileIO.UIOption.AllDialogs)
+                FileSystemCopyStandIn.CopyFile(元path, 先path, FileIO.UIOption.AllDialogs)
             Catch ex As Exception
                 例外停止(ex.Message)
             End Try

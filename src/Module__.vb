@@ -144,13 +144,21 @@ Module Module機能
     ''' <summary>
     ''' Tabs and CRLFs would break the tab-separated stored line, so each becomes a marker plus
     ''' ChrW(31). For example, "a" &amp; vbTab &amp; "b" becomes "a⇨" &amp; ChrW(31) &amp; "b". A
-    ''' lone CR or LF is not changed.
+    ''' lone LF, which a multiline TextBox gives for a line break under Mono, counts as CRLF; a lone
+    ''' CR is not changed.
     ''' </summary>
     Public Function 単行縮dataへの圧縮(ByVal 文章 As String) As String
-        文章 = Replace(文章, vbCrLf, "⏎" & ChrW(31))
+        文章 = Replace(改行をCrLfに(文章), vbCrLf, "⏎" & ChrW(31))
         文章 = Replace(文章, vbTab, "⇨" & ChrW(31))
 
         Return 文章
+    End Function
+
+    ''' <summary>
+    ''' Under Mono a multiline TextBox breaks its lines with a lone LF; this gives CRLF, as on Windows.
+    ''' </summary>
+    Public Function 改行をCrLfに(ByVal 文章 As String) As String
+        Return Replace(Replace(文章, vbCrLf, vbLf), vbLf, vbCrLf)
     End Function
 
     Class C_機能file名解釈

@@ -36,4 +36,24 @@ Public Class MouseSettingTests
         Assert.Contains("Shift+右" & vbTab & vbTab & vbTab & " " & vbCrLf, saved)
         Assert.DoesNotContain("左", saved)
     End Sub
+
+    <Fact>
+    Public Sub 二行で打った実行処理はCRLFの行で登録され動く()
+        Dim f = 新しい設定フォルダ()
+        Dim outPath = Path.Combine(f, "n.txt")
+        共通呼び出し設定()
+        Dim fm = Application.OpenForms.OfType(Of Form設定マウス).Single()
+        fm.ComboBoxボタン.SelectedIndex = 0
+        fm.ComboBoxジェスチャー.SelectedIndex = 1
+        fm.ComboBox機能種別.SelectedIndex = 記号toIx("E")
+        ' Under Mono a line break typed into a multiline TextBox is a lone LF.
+        fm.TextBox機能設定.Text = "n=#6*7" & vbLf & "write n,""" & outPath & """"
+        fm.Button設定登録.PerformClick()
+        fm.Close()
+        Assert.Contains("E n=#6*7⏎" & ChrW(31) & "write", File.ReadAllText(Path.Combine(f, "KeyButton", "＊.utf8")))
+        ' A new setting starts with Shift checked.
+        Dim d = Ks_Getアプリ別機能("＊").GetD(1, 0, 1)
+        機能指定実行(d.機能記号, d.機能文字列, IntPtr.Zero, "test")
+        Assert.Equal("42", File.ReadAllText(outPath))
+    End Sub
 End Class
