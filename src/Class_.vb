@@ -258,8 +258,8 @@ Public Class Class式
                 Dim hix As Integer = Val(sp.後半)
                 Dim 括弧内 As String = 括弧内保存(hix)
                 ' A bare bracket with no name is evaluated as a text expression and then converted
-                ' to Integer through 計算.
-                If 関数名 = "" Then Return 計算(文字列式解析(括弧内)).ToString
+                ' to Integer through 計算. The rest of the chain then transforms that value.
+                If 関数名 = "" Then 値 = 計算(文字列式解析(括弧内)).ToString : Continue For
 
                 引値s = Split括弧skip(括弧内)
                 引値数 = 引値s.Count
@@ -503,7 +503,7 @@ Public Class Class式
     End Function
     Private Function Format(値 As String, 書式 As String) As String
         Try
-            If IsNumeric(値) Then Return Val(値).ToString(書式)
+            If IsNumeric(値) Then Return CDbl(値).ToString(書式)
             If IsDate(値) Then Return CDate(値).ToString(書式)
             Return 文法違反(書式 & "ErrorTarget:" & 値)
         Catch ex As Exception
@@ -646,6 +646,8 @@ Public Class Class式
         Select Case 調査種別.ToLower
             Case "max"
                 If IsZoomed(PBK_hWnd) Then Return "1" Else Return "0"
+            Case Else
+                Return 文法違反("window_" & 調査種別)
         End Select
 
     End Function
@@ -898,11 +900,10 @@ Public Class Class式
 
         Dim sb As New StringBuilder
         Try
-            Dim bmp As Bitmap = New Bitmap(path)
-            With bmp
-                sb.Append("width" & Chr(9) & .Width.ToString & vbCrLf)
-                sb.Append("height" & Chr(9) & .Height.ToString & vbCrLf)
-            End With
+            Using bmp As Bitmap = New Bitmap(path)
+                sb.Append("width" & Chr(9) & bmp.Width.ToString & vbCrLf)
+                sb.Append("height" & Chr(9) & bmp.Height.ToString & vbCrLf)
+            End Using
         Catch ex As Exception
 
         End Try

@@ -120,6 +120,8 @@ Public Class Form_Key名入力
 
     Private Sub ComboBox_AllKeys_SelectedIndexChanged(sender As Object, e As EventArgs) Handles ComboBox_AllKeys.SelectedIndexChanged
 
+        ' Clearing this list from the other handler or KeyDown keeps the base key.
+        If ComboBox_AllKeys.SelectedIndex < 0 Then Exit Sub
         素キー = ComboBox_AllKeys.SelectedItem
         キー文字列設定()
         ComboBox_MouseKeys.SelectedIndex = -1
@@ -127,6 +129,7 @@ Public Class Form_Key名入力
 
     Private Sub ComboBox_MouseKeys_SelectedIndexChanged(sender As Object, e As EventArgs) Handles ComboBox_MouseKeys.SelectedIndexChanged
 
+        If ComboBox_MouseKeys.SelectedIndex < 0 Then Exit Sub
         素キー = ComboBox_MouseKeys.SelectedItem
         キー文字列設定()
         ComboBox_AllKeys.SelectedIndex = -1

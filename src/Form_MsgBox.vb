@@ -59,10 +59,10 @@ Public Class Form_MsgBox
         ButtonCancel.ForeColor = Color.Gray
     End Sub
     Private Sub ButtonOK_MouseEnter(sender As Object, e As EventArgs) Handles ButtonOK.MouseEnter
-        ButtonCancel.ForeColor = Color.Black
+        ButtonOK.ForeColor = Color.Black
     End Sub
     Private Sub ButtonOK_MouseLeave(sender As Object, e As EventArgs) Handles ButtonOK.MouseLeave
-        ButtonCancel.ForeColor = Color.Gray
+        ButtonOK.ForeColor = Color.Gray
     End Sub
 
 End Class

@@ -165,6 +165,7 @@ Public Class Form入力
     End Function
 
     Private Sub 生成1行分()
+        記憶値 = 環境.変値参照(項目.名前)
         If 項目.右側継続配置 Then
             ' A line starting with ";" continues the previous row. This cancels the 行間 added after
             ' that row, and LocationX keeps running from the right edge of the previous control,
@@ -214,7 +215,6 @@ Public Class Form入力
         End Select
 
         Dim lbl As New Label
-        記憶値 = 環境.変値参照(s)
         With lbl
             .Name = "L" + CStr(項目ix)
             .Text = s

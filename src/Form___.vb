@@ -10,7 +10,8 @@ Public Class Form_待ち
         ' begin.
         Dim ms秒 As Double = (指定秒 - 残り秒) * 1000
         System.Threading.Thread.Sleep(CInt(ms秒))
-        Timer1.Start()
+        ' Under one second the wait is already over.
+        If 残り秒 > 0 Then Timer1.Start() Else Close()
     End Sub
 
     Private Sub Form待ち_FormClosed(sender As Object, e As FormClosedEventArgs) Handles MyBase.FormClosed

@@ -189,7 +189,7 @@ Public Class Formランチャ
     ''' launcher window, so Form1 stays visible for that window.
     ''' </summary>
     Private Sub Formランチャ_Closed(sender As Object, e As EventArgs) Handles MyBase.Closed
-        If Watcher IsNot Nothing Then Watcher.EnableRaisingEvents = False
+        If Watcher IsNot Nothing Then Watcher.Dispose()
         If Joho_updated Then
             Joho_write()
         End If
@@ -818,7 +818,13 @@ Public Class Formランチャ
     ''' into 32 gives 32 × 16 drawn at dy = 8.
     ''' </summary>
     Private Function Get画像Iamge(file As String) As Image
-        Dim bmp As New Bitmap(GetFilePath(file))
+        Dim bmp As Bitmap
+        Try
+            bmp = New Bitmap(GetFilePath(file))
+        Catch ex As Exception
+            ' A damaged image gets the fallback icon, and the other items are still placed.
+            Return GetElseIconImag(file)
+        End Try
         Dim w As Integer = bmp.Width
         Dim h As Integer = bmp.Height
         Dim maxsize As Integer = ボタンiconSize
@@ -936,12 +942,15 @@ Public Class Formランチャ
         Dim size = 9 * 枡印幅 \ 32
         Dim ff As New Font("Arial Black", size)
         Dim g As Graphics = Graphics.FromImage(img)
-        Dim p1 As New Pen(New System.Drawing.SolidBrush(Color.Red))
+        Dim p1 As New Pen(Color.Red)
         Dim b1 As New SolidBrush(fcol)
         g.FillRectangle(b1, x, y, w, w)
         g.DrawString(key, ff, brush, rect)
         g.Dispose()
         brush.Dispose()
+        ff.Dispose()
+        p1.Dispose()
+        b1.Dispose()
     End Sub
     Private Function GetFolderImage() As Image
         Return GetImg32(My.Resources.folder64)
@@ -1172,7 +1181,7 @@ Public Class Formランチャ
         Dim file As String = FileNames(ix)
 
         If (MouseButtons And MouseButtons.Left) = System.Windows.Forms.MouseButtons.Left Then
-            If IsマウスがWindow範囲内() = False AndAlso Drop済 = False Then
+            If IsマウスがWindow範囲内() = False AndAlso Drop済 = False AndAlso file <> "" Then
                 Mx_移動end()
                 Dim filePath As String = GetFilePath(file)
                 FileNameDrop(filePath)
@@ -1317,7 +1326,7 @@ Public Class Formランチャ
         Dim x As Integer = Int(mpos.X / (ボタンSize.Width + ボタン格子幅))
         Dim y As Integer = Int(mpos.Y / (ボタンSize.Height + ボタン格子幅))
         Dim ix = XYtoI(x, y)
-        If ix < 0 Then ix = -1
+        If ix < 0 OrElse x < 0 Then ix = -1
         If ix > IxMax Then ix = -1
         Return ix
     End Function
@@ -1454,7 +1463,7 @@ Public Class Formランチャ
             If コントロールキーが押されている() Then Exit Sub
             If 実行後閉じない Then Exit Sub
         End If
-        Form1.Visible = False
+        If 対象枠消去命令 Then Form1.Visible = False
         Close()
 
     End Sub
@@ -1676,6 +1685,8 @@ Public Class Formランチャ
             Dim format As ImageFormat = ImageFormat.Png
             rsports2.Save(makeFilePath, format)
         Catch ex As Exception
+            rsports2.Dispose()
+            oldBmp.Dispose()
             Return False
         End Try
         rsports2.Dispose()
@@ -1743,13 +1754,13 @@ Public Class Formランチャ
 
         Dim file As String = GetFilename(選択ix)
         If file = "" Then Exit Sub
-        IconPngFile削除()
         Dim path As String = GetFilePath(file)
         Try
             If IsDir(file) Then
                 SystemSounds.Asterisk.Play()
                 If MsgBoxOkCancel("ランチャフォルダの 「" + file + "」 を削除しますか",
                                    "フォルダ削除") = System.Windows.Forms.DialogResult.OK Then
+                    IconPngFile削除()
                     My.Computer.FileSystem.DeleteDirectory(path,
                                                            FileIO.UIOption.OnlyErrorDialogs,
                                                            FileIO.RecycleOption.SendToRecycleBin,
@@ -1757,6 +1768,7 @@ Public Class Formランチャ
 
                 End If
             Else
+                IconPngFile削除()
                 My.Computer.FileSystem.DeleteFile(path,
                                                   FileIO.UIOption.OnlyErrorDialogs,
                                                   FileIO.RecycleOption.SendToRecycleBin,
@@ -1989,7 +2001,9 @@ Public Class Formランチャ
             Exit Sub
         End Try
 
-        If Path.GetDirectoryName(DropedPath) = ランチャフォルダ Then
+        ' Over a folder item the drop goes into that folder, and the cell keeps the folder.
+        Dim フォルダへ As Boolean = IsDir(オリジナルをアイコンで使う)
+        If Path.GetDirectoryName(DropedPath) = ランチャフォルダ AndAlso Not フォルダへ Then
             Joho_move(newfile, ix)
             Exit Sub
         End If
@@ -2002,13 +2016,14 @@ Public Class Formランチャ
                 End If
             End If
         End If
+        If フォルダへ Then newfile = Path.Combine(オリジナルをアイコンで使う, newfile)
         If e.Data.GetDataPresent("UniformResourceLocator") Then
-            newfile = DragDromSubURL(ランチャフォルダ, e)
+            newfile = DragDromSubURL(If(フォルダへ, GetFilePath(オリジナルをアイコンで使う), ランチャフォルダ), e)
         Else
             newfile = DragDropSub(DropedPath, newfile, e.Effect)
             If Is画像拡張子(DropedPath) Then PngIconCopy(DropedPath, GetIconFilePath(newfile), ボタンiconSize)
         End If
-        If newfile = "" Then Exit Sub
+        If newfile = "" OrElse フォルダへ Then Exit Sub
         SetFileName(ix, newfile)
 
     End Sub
@@ -2099,7 +2114,7 @@ Public Class Formランチャ
                 End If
             End If
 
-            MakeFavicon画像(UrlAddress, sitename)
+            MakeFavicon画像(UrlAddress, sitename + ".url")
 
             Dim newFile As String = Path.Combine(作成フォルダ, sitename + ".url")
             URLショートカットの作成(newFile, UrlAddress)
@@ -2145,16 +2160,18 @@ Public Class Formランチャ
 
                 '--- favicon の取得
                 ' レスポンスの取得（ダウンロード）
-                Dim resp As System.Net.HttpWebResponse =
+                Using resp As System.Net.HttpWebResponse =
                     wreq.GetResponse()
-                ' BODY データを読み取るために Stream を返す
-                Dim stream As System.IO.Stream = resp.GetResponseStream()
-                ' stream からイメージの生成
-                Dim image As System.Drawing.Image = System.Drawing.Image.FromStream(stream)
+                    ' BODY データを読み取るために Stream を返す
+                    Dim stream As System.IO.Stream = resp.GetResponseStream()
+                    ' stream からイメージの生成
+                    Using image As System.Drawing.Image = System.Drawing.Image.FromStream(stream)
 
-                ' 画像の保存
-                Dim icopath As String = GetIconFilePath(filename)
-                image.Save(icopath, Imaging.ImageFormat.Png)
+                        ' 画像の保存
+                        Dim icopath As String = GetIconFilePath(filename)
+                        image.Save(icopath, Imaging.ImageFormat.Png)
+                    End Using
+                End Using
 
                 Return True
             End If
@@ -2289,6 +2306,7 @@ Public Class Formランチャ
         ToolStripMenuItem_貼付け.Enabled = IsClipedFileExist()
 
         ToolStripMenuItem_登録.Visible = 選択ix >= 0 AndAlso f1 = ""
+        ToolStripMenuItem行列編集.Visible = 選択ix >= 0
         Dim iconfile As String = GetPngFile(f1)
         ToolStripMenuItem_Icon削除.Visible = 選択ix >= 0 AndAlso iconfile <> ""
 

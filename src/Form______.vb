@@ -41,7 +41,7 @@ Public Class Formドラッグ表現
         If 強調 Then
             Labelct名.ForeColor = Color.Red
         Else
-            Labelct名.ForeColor = Color.Red
+            Labelct名.ForeColor = If(n <= 4, Color.Blue, Color.FromArgb(128, 128, 255))
         End If
     End Sub
 

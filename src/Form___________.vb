@@ -424,8 +424,8 @@ Public Class Formランチャボタン表現
     End Sub
 
     Private Sub Timer適用_Tick(sender As Object, e As EventArgs) Handles Timer適用.Tick
-        適用()
         Timer適用.Stop()
+        適用()
     End Sub
 
     ''' <summary>

@@ -67,9 +67,10 @@ Module Module1
     End Sub
 
     Public Function 解像度倍数取得(m As Form) As Double
-        Dim g As Graphics = Graphics.FromHwnd(m.Handle)
-        ' 96 DPI is the 100% scale, so 144 DPI gives 1.5.
-        Return g.DpiX / 96
+        Using g As Graphics = Graphics.FromHwnd(m.Handle)
+            ' 96 DPI is the 100% scale, so 144 DPI gives 1.5.
+            Return g.DpiX / 96
+        End Using
     End Function
 
     ''' <summary>
@@ -598,7 +599,7 @@ Module Module1
     Public Function 画像読み込み(ByVal 画像パス As String) As Bitmap
         Try
             Using fs As New FileStream(画像パス, FileMode.Open, FileAccess.Read)
-                Return Image.FromStream(fs)
+                Return New Bitmap(Image.FromStream(fs))
             End Using
         Catch ex As Exception
             BeepMsg(ex.Message, 画像パス)

@@ -20,11 +20,12 @@ Module Module_Menu処理
             FormKey名入力 = New Form_Key名入力
             新Formを右横に配置(MeForm, FormKey名入力)
             With FormKey名入力
-                .Owner = MeForm
-                .対象TextBox = TextBox機能設定
                 .CallBackWhenClose = Sub(s) キー機能入力補助End()
             End With
         End If
+        ' An open helper is handed to the text box and form that call it now.
+        FormKey名入力.Owner = MeForm
+        FormKey名入力.対象TextBox = TextBox機能設定
         FormKey名入力.Show()
     End Sub
 

@@ -85,10 +85,9 @@ Module Module呼出
         Dim folder = Module1.SettingsFolder_KeyButton
         Dim files = IO.Directory.GetFiles(folder)
         For Each fpath As String In files
+            ' Only ".utf8" is stripped, so a name holding a dot, such as a title with a file name,
+            ' loads whole.
             Dim pname = IO.Path.GetFileNameWithoutExtension(fpath)
-            ' Strips a second extension too, so "a.b.utf8" loads as "a". Two files that reduce to
-            ' the same name make Add throw.
-            pname = IO.Path.GetFileNameWithoutExtension(pname)
             Dim kb As New アプリ別機能
             kb.Read(pname)
             KeyButtons.Add(pname, kb)

@@ -347,7 +347,7 @@ Module Module実行
                         Case "write" : Write命令(txt1, txt2, txt3)
                         Case "makedir" : MakeDir(txt1)
                         Case "msgbox" : MsgBoxOk(txt1, txt2)
-                        Case "clip" : Clipboard.SetText(txt1)
+                        Case "clip" : If txt1 = "" Then Clipboard.Clear() Else Clipboard.SetText(txt1)
                         Case "launcher" : OpenLauncher(txt1)
                         Case "mousepoint" : MusePoint(txt1, txt2)
                         Case "click" : ClickRtn(txt1, txt2)
@@ -635,8 +635,12 @@ Module Module実行
         End Sub
 
         Private Sub SendWaite処理(送信文字列 As String)
-            SetForegroundWindow(実行hWnd)
-            System.Windows.Forms.SendKeys.SendWait(送信文字列)
+            Try
+                SetForegroundWindow(実行hWnd)
+                System.Windows.Forms.SendKeys.SendWait(送信文字列)
+            Catch ex As Exception
+                例外停止(ex.Message)
+            End Try
         End Sub
 
         '基本操作------------------------------------------------------------------------
@@ -720,8 +724,13 @@ Module Module実行
         Private Sub MusePoint(x As String, y As String)
             Dim pnt As Point
             ' These are absolute screen coordinates.
-            pnt.X = CInt(x)
-            pnt.Y = CInt(y)
+            Try
+                pnt.X = CInt(x)
+                pnt.Y = CInt(y)
+            Catch ex As Exception
+                例外停止(ex.Message)
+                Return
+            End Try
             Cursor.Position = pnt
         End Sub
 
@@ -731,7 +740,7 @@ Module Module実行
             ''' <summary>
             '''          '固定文字列呼び出=欄外は固定但し欄内はNo
             ''' </summary>
-            Private 固定文字列s As List(Of String)
+            Private 固定文字列s As New List(Of String)
             Public Sub New(text As String)
                 Dim 集計機 As Integer = 0
                 Dim 位置 As Integer = 0
@@ -743,16 +752,18 @@ Module Module実行
                         Exit Do
                     End If
                     sb.Append(text.Substring(位置, idx - 位置))
-                    位置 += 1
+                    位置 = idx + 1
                     idx = text.IndexOf(""""c, 位置)
+                    ' Without a closing quote, the rest of the text is the fixed string.
                     If idx < 0 Then
+                        idx = text.Length
                     End If
                     Dim txt As String = text.Substring(位置, idx - 位置)
                     固定文字列s.Add(txt)
                     sb.Append("""" & 集計機 & """")
                     集計機 += 1
-                    位置 += 1
-                Loop While True
+                    位置 = idx + 1
+                Loop While 位置 <= text.Length
             End Sub
 
 

@@ -106,7 +106,8 @@ Module Module機能
             Case "K" : Return My.Resources.リターン48
             Case "W" : Return My.Resources.語句貼付
             Case "E" : Return My.Resources.歯車
-            Case "M", 機能記号_linkメニュー : Return My.Resources.メニュー
+            Case "M" : Return My.Resources.メニュー
+            Case 機能記号_linkメニュー : Return My.Resources.メニューリンク48
             Case "L" : Return My.Resources.田
             Case "F" : Return My.Resources.file48
             Case 機能記号_linkキーコード送信 : Return My.Resources.リターンリンク48

@@ -37,6 +37,20 @@ Public Class KeyTests
     End Sub
 
     <Fact>
+    Public Sub キー名入力は一覧とマウスボタンとキーのどれを替えても基のキーを保つ()
+        Using f As New Form_Key名入力
+            f.Show()
+            f.ComboBox_MouseKeys.SelectedIndex = 0
+            f.ComboBox_AllKeys.SelectedIndex = f.ComboBox_AllKeys.Items.IndexOf("A")
+            Assert.Equal("A", f.LabelKey名.Text)
+            f.ComboBox_MouseKeys.SelectedIndex = 1
+            Assert.Equal("MB_Middle", f.LabelKey名.Text)
+            発生(f, "OnKeyDown", New KeyEventArgs(Keys.Control Or Keys.F5))
+            Assert.Equal("Ctrl+F5", f.LabelKey名.Text)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub 修飾キーと方向のある行は同じ組と文に読み戻る()
         Dim kb As New アプリ別機能
         Dim obd As New OptBotDrg(3, 2, 6)

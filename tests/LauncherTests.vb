@@ -24,6 +24,41 @@ Public Class LauncherTests
     End Sub
 
     <Fact>
+    Public Sub 壊れた画像の後も並び_フォルダの欄へのドロップは中へ入り_題名の右クリックでは行列編集が無い()
+        Dim f = 新しい設定フォルダ()
+        Dim tools = Path.Combine(f, "Base", "tools")
+        Directory.CreateDirectory(Path.Combine(tools, "sub"))
+        File.WriteAllText(Path.Combine(tools, "bad.png"), "not an image")
+        File.WriteAllText(Path.Combine(tools, "z.txt"), "z")
+        Dim outside = Path.Combine(f, "x.txt")
+        File.WriteAllText(outside, "x")
+        Using 箱 As New 箱見張り
+            機能指定実行("L", "tools", IntPtr.Zero, "test")
+            待つ(200)
+            Dim launcher = Application.OpenForms.OfType(Of Formランチャ).Single()
+            Try
+                Dim buttons = launcher.Panel1.Controls.Cast(Of Control)
+                Assert.Contains(buttons, Function(b) b.Text = "bad")
+                Assert.Contains(buttons, Function(b) b.Text = "z")
+
+                Dim subButton = buttons.First(Function(b) b.Text = "sub")
+                Dim drop As New DataObject(DataFormats.FileDrop, {outside})
+                発生(launcher, "MenuBottons_DragDrop", subButton, New DragEventArgs(drop, 0, 0, 0, DragDropEffects.All, DragDropEffects.Move))
+                Assert.True(File.Exists(Path.Combine(tools, "sub", "x.txt")))
+                Assert.Equal("sub", subButton.Text)
+
+                ' WM_NCRBUTTONDOWN on the caption.
+                発生(launcher, "WndProc", Message.Create(launcher.Handle, &HA4, New IntPtr(2), IntPtr.Zero))
+                Assert.False(launcher.ToolStripMenuItem行列編集.Available)
+                launcher.ContextMenuStrip1.Close()
+            Finally
+                launcher.Close()
+            End Try
+            Assert.Empty(箱.文)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub ボタン定義は書込んだ値を読込で戻し_無い定義は既定値のままFalse()
         新しい設定フォルダ()
         Dim w As New Classランチャ_ボタン情報 With {

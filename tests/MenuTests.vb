@@ -2,17 +2,6 @@ Imports System.Reflection
 
 ''' <summary>The menu window Form_Menu: the M job, and its keys, commands and new sub-menus.</summary>
 Public Class MenuTests
-    ''' <summary>Raises a control's event the way WinForms does, through its protected On… method.</summary>
-    Private Shared Sub 発生(target As Object, on名 As String, e As EventArgs)
-        Dim t = target.GetType()
-        Dim m As MethodInfo = Nothing
-        Do While m Is Nothing
-            m = t.GetMethod(on名, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.DeclaredOnly)
-            t = t.BaseType
-        Loop
-        m.Invoke(target, {e})
-    End Sub
-
     Private Shared Function メニューを開く(f As String, 行 As String()) As Form_Menu
         File.WriteAllText(Path.Combine(f, "Base", "m.M.utf8"), String.Join(vbCrLf, 行) & vbCrLf)
         機能指定実行("M", "m", IntPtr.Zero, "test")

@@ -60,6 +60,19 @@ Public Class ScriptTests
     End Sub
 
     <Fact>
+    Public Sub inputの項目は_付きの名も右に続く行もそれぞれの変数の値で始まる()
+        Dim 環境 As New C実行環境(IntPtr.Zero, "test")
+        環境.変値代入("a", "A")
+        環境.変値代入("_b", "B")
+        環境.変値代入("c", "C")
+        Using fm As New Form入力 With {.式 = New Class式(環境), .環境 = 環境,
+                                      .入力指示文 = "a=textbox" & vbCrLf & "_b=textbox" & vbCrLf & ";c=textbox"}
+            fm.Show()
+            Assert.Equal({"A", "B", "C"}, {0, 1, 2}.Select(Function(i) fm.Controls("C" & i).Text))
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub 字下げした見出しとforeachrowの変数名()
         Dim script = String.Join(vbCrLf, {
             "rows=""x"";\n",

@@ -12,8 +12,11 @@ Public Class StartTests
 
         File.WriteAllText(Path.Combine(f, "KeyButton", "xterm.utf8"),
                           "右" & vbTab & "" & vbTab & "中央" & vbTab & "E msgbox:a" & vbCrLf, Text.Encoding.UTF8)
+        ' A title setting whose name holds a dot.
+        File.WriteAllText(Path.Combine(f, "KeyButton", "xterm_T_a.txt - ed.utf8"), "", Text.Encoding.UTF8)
         SettingFolder_設定(f)
         Assert.True(Ks_Exist("xterm"))
+        Assert.True(Ks_Exist("xterm_T_a.txt - ed"))
         Dim ks As New Ks_Get("xterm", 0, 0, 0)
         Assert.True(ks.Exist)
         Assert.Equal("E", ks.機能記号)

@@ -21,6 +21,20 @@ Public Module TestHelpers
         Return f
     End Function
 
+    ''' <summary>
+    ''' Runs a non-public method of the target or of a base class: a control's protected On… method,
+    ''' which raises its event the way WinForms does, or a form's own handler.
+    ''' </summary>
+    Public Function 発生(target As Object, 名 As String, ParamArray args As Object()) As Object
+        Dim t = target.GetType()
+        Dim m As Reflection.MethodInfo = Nothing
+        Do While m Is Nothing
+            m = t.GetMethod(名, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.DeclaredOnly)
+            t = t.BaseType
+        Loop
+        Return m.Invoke(target, args)
+    End Function
+
 End Module
 
 ''' <summary>Closes each message box that the program shows and keeps its text.</summary>
