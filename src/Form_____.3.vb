@@ -338,6 +338,7 @@ Public Class Form設定マウス
     End Sub
 
     Private Sub 複写()
+        If ListBox定義リスト.SelectedIndex < 0 Then Exit Sub
         Dim obd As OptBotDrg = GetSelectedObd()
         Dim s As String = 接頭語 & DA.Get行string(obd).TrimEnd(ControlChars.Cr, ControlChars.Lf)
         Clipboard.SetText(s)
@@ -463,6 +464,7 @@ Public Class Form設定マウス
 
     End Sub
     Private Sub 削除()
+        If ListBox定義リスト.SelectedIndex < 0 Then Exit Sub
         Dim obd As OptBotDrg = GetSelectedObd()
         DA.Delete(obd)
         定義済リスト表示()

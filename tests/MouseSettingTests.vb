@@ -23,6 +23,10 @@ Public Class MouseSettingTests
 
         ' The plain left button stays unregistrable for ＊, even after the popup text is edited.
         fm.ListBox定義リスト.SelectedIndex = -1
+        ' With no entry selected, copy and delete from the list's menu do nothing.
+        発生(fm.ToolStripMenuItem_コピー, "OnClick", EventArgs.Empty)
+        発生(fm.ToolStripMenuItem削除, "OnClick", EventArgs.Empty)
+        Assert.True(kb.Exist(1, 0, 1))
         fm.ComboBoxボタン.SelectedIndex = 2
         fm.CheckBox_Shift.Checked = False
         fm.TextBoxポップ表示.Text = "x"
