@@ -853,7 +853,13 @@ Public Class Formランチャ
     ''' Scaled like Get画像Iamge but not padded, so the result need not be square.
     ''' </summary>
     Private Function GetUserIcon(file As String) As Image
-        Dim bmp As New Bitmap(GetFilePath(file))
+        Dim bmp As Bitmap
+        Try
+            bmp = New Bitmap(GetFilePath(file))
+        Catch ex As Exception
+            ' A damaged icon is passed over, and the item gets its usual image.
+            Return Nothing
+        End Try
         Dim w As Integer = bmp.Width
         Dim h As Integer = bmp.Height
         Dim maxsize = ボタンiconSize

@@ -30,6 +30,7 @@ Public Class LauncherTests
         Directory.CreateDirectory(Path.Combine(tools, "sub"))
         File.WriteAllText(Path.Combine(tools, "bad.png"), "not an image")
         File.WriteAllText(Path.Combine(tools, "z.txt"), "z")
+        File.WriteAllText(Path.Combine(tools, "!z.png"), "not an icon")
         Dim outside = Path.Combine(f, "x.txt")
         File.WriteAllText(outside, "x")
         Using 箱 As New 箱見張り
