@@ -1324,7 +1324,8 @@ Public Class Formランチャ
         Return XYtoI(x, y)
     End Function
     ''' <summary>
-    ''' Negative client coordinates floor below zero, and indexes past the last slot give -1.
+    ''' Negative client coordinates floor below zero. Left of the first column, or past the last
+    ''' slot, gives -1.
     ''' </summary>
     Private Function マウス位置からix() As Integer
         Dim mpos As Point = Cursor.Position
