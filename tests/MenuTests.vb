@@ -34,7 +34,7 @@ Public Class MenuTests
                 "" & vbTab & "del" & vbTab & "W y" & vbTab})
             Dim strip = menu.ContextMenuStrip_Menu
 
-            ' 3: a new sub-menu gets the file that opening it looks for.
+            ' A new sub-menu gets the file that opening it looks for.
             Dim 入力 As New Timer With {.Interval = 50}
             AddHandler 入力.Tick, Sub()
                                     For Each d In Application.OpenForms.OfType(Of Form_名前入力2).ToList()
@@ -47,12 +47,12 @@ Public Class MenuTests
             GetType(Form_Menu).GetMethod("新規メニュー", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(menu, Nothing)
             Assert.True(File.Exists(GetMenuFilePath("newsub")))
 
-            ' 2: Ctrl+D deletes the highlighted entry, the second shown but the third in the file.
+            ' Ctrl+D deletes the highlighted entry, the second shown but the third in the file.
             strip.Items.OfType(Of ToolStripMenuItem).Single(Function(i) i.Text = "del").Select()
             発生(menu, "OnKeyUp", New KeyEventArgs(Keys.Control Or Keys.D))
             Assert.Equal({"hidden", "newsub", "mid"}, File.ReadAllLines(GetMenuFilePath("m")).Select(Function(l) l.Split(ControlChars.Tab)(1)))
 
-            ' 1: a middle click in a key box gives the key that a middle click in the menu runs.
+            ' A middle click in a key box gives the key that a middle click in the menu runs.
             Dim cb As New ComboBox
             When_キー_MouseDown(cb, New MouseEventArgs(MouseButtons.Middle, 1, 0, 0, 0))
             Assert.Equal("㊥", cb.Text)
