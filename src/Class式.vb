@@ -228,8 +228,7 @@ Public Class Class式
         Dim sb As New StringBuilder
         Dim xs As String() = Split(b式, ";")
         For Each x As String In xs
-            Dim s = 文字列項演算(x.Trim)
-            sb.Append(s)
+            sb.Append(文字列項演算(x.Trim))
         Next
         Return sb.ToString
     End Function
@@ -315,8 +314,7 @@ Public Class Class式
         Return 環境.関文参照(関文名, xs1)
     End Function
     Private Function Fix処理(変身文字列 As String) As String
-        Dim a = 変身.具体化(変身文字列)
-        Return a
+        Return 変身.具体化(変身文字列)
     End Function
 
     ''' <summary>
@@ -455,7 +453,6 @@ Public Class Class式
     ''' </summary>
     Private Function Dic(text As String, key As String) As String
         Dim xs = Split(text, vbCrLf)
-        Dim dict As New Dictionary(Of String, String)
         For Each x In xs
             Dim sp As New Split2(x, Chr(9))
             If sp.前半() = key Then
@@ -514,8 +511,7 @@ Public Class Class式
         Dim tsvd As New C_tsvData(tsvdata)
         Dim 行index = GetTableIndex(行指定, tsvd, True)
         Dim 列index = GetTableIndex(列指定, tsvd, False)
-        Dim value = tsvd.Item(行index, 列index)
-        Return value
+        Return tsvd.Item(行index, 列index)
     End Function
     ''' <summary>
     ''' "#" forces arithmetic, and text that starts like a number ("0"–"9", "+", "-", "(") is
@@ -584,8 +580,7 @@ Public Class Class式
             Select Case c
                 Case "("c
                     Dim s = Get括弧範囲内文字列(文字列式, p + 1)
-                    Dim t As String = 括弧内を分離(s)
-                    括弧内保存.Add(t)
+                    括弧内保存.Add(括弧内を分離(s))
                     sb.Append("(" & 括弧内保存ix & ")")
                     括弧内保存ix += 1
                     p = p + 1 + s.Length + 1
@@ -625,8 +620,7 @@ Public Class Class式
         For ix As Integer = 0 To 文字列.Length - 1
             Select Case 文字列.Substring(ix, 1)
                 Case ","
-                    Dim s = 文字列.Substring(sp, ix - sp)
-                    戻り値.Add(s)
+                    戻り値.Add(文字列.Substring(sp, ix - sp))
                     sp = ix + 1
                 Case "("
                     ix += 1
@@ -715,13 +709,13 @@ Public Class Class式
                 objSelectedItems = doc.SelectedItems
                 Select Case 指定
                     Case ""
-                        Dim sbSB As New StringBuilder
+                        Dim sb As New StringBuilder
                         For intCounter As Integer = 0 To objSelectedItems.count - 1
                             Dim o = objSelectedItems.item(intCounter)
-                            If intCounter > 0 Then Call sbSB.Append(vbCrLf)
-                            sbSB.Append(o.path)
+                            If intCounter > 0 Then Call sb.Append(vbCrLf)
+                            sb.Append(o.path)
                         Next
-                        dirList = sbSB.ToString
+                        dirList = sb.ToString
                     Case Else
                         Dim s_ix As Integer = Val(指定)
                         If objSelectedItems.count > 0 And objSelectedItems.count > s_ix Then
@@ -804,8 +798,7 @@ Public Class Class式
                     result = 機種依存文字置換(c)
                 Case Else
                     Const kisyu As String = "㍉㌔㌢㍍㌘㌧㌃㌶㍑㍗㌍㌦㌣㌫㍊㌻㎜㎝㎞㎎㎏㏄㎡㍻〝〟№㏍℡㊤㊥㊦㊧㊨㈱㈲㈹㍾㍽㍼≒≡∫∮∑√⊥∠∟⊿∵∩∪"
-                    Dim x As Integer = kisyu.IndexOf(c)
-                    If x >= 0 Then
+                    If kisyu.IndexOf(c) >= 0 Then
                         result = 機種依存文字置換(c)
                     End If
             End Select

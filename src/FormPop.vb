@@ -28,8 +28,7 @@ Public Class FormPop
     Public Sub 判定範囲設定()
         ' The width is at least 10 before scaling. DragWidth 40 with a factor of 1.5 gives s = 60
         ' and 半幅 = 30.
-        Dim S_ As Double = Math.Max(My.Settings.DragWidth, 10) * Module1.解像度倍数取得(Me)
-        Dim s As Integer = CInt(S_)
+        Dim s As Integer = CInt(Math.Max(My.Settings.DragWidth, 10) * Module1.解像度倍数取得(Me))
         判定範囲.Size = New Size(s, s)
         半幅 = CInt(s * 0.5)
     End Sub
@@ -45,7 +44,6 @@ Public Class FormPop
         Pop起動中 = True
         LabelSet(0)
 
-        Dim mP As Point = Cursor.Position
         Dim labelSize As Size = TextRenderer.MeasureText(PBK_表示, Label1.Font)
         Width = labelSize.Height + labelSize.Width + 2 + SystemInformation.BorderSize.Width * 2
         Height = labelSize.Height + 2 + SystemInformation.BorderSize.Height * 2
@@ -80,8 +78,7 @@ Public Class FormPop
     Private Function 表示する矢印設定がある() As Boolean
         Dim result As Boolean = False
         For n As Integer = 1 To 8
-            Dim ex As Boolean = PBK_アプリ別機能.Exist(PBK_opt, PBK_bot, n)
-            If ex = True Then result = True
+            If PBK_アプリ別機能.Exist(PBK_opt, PBK_bot, n) = True Then result = True
         Next
         Return result
     End Function
@@ -96,8 +93,7 @@ Public Class FormPop
     End Sub
 
     Private Function Get中心size() As Size
-        Dim p As Size = New Size(CInt(Width * 0.5), CInt(Height * 0.5))
-        Return p
+        Return New Size(CInt(Width * 0.5), CInt(Height * 0.5))
     End Function
 
     Public Sub 消す()
@@ -160,8 +156,7 @@ Public Class FormPop
 
     Private Sub GetPBK表示機能(drg As Integer)
         色設定(drg)
-        Dim ex As Boolean = PBK_アプリ別機能.Exist(PBK_opt, PBK_bot, drg)
-        If ex = False Then
+        If PBK_アプリ別機能.Exist(PBK_opt, PBK_bot, drg) = False Then
             PBK_機能記号 = "N"
             PBK_機能文字列 = ""
             PBK_表示 = ""

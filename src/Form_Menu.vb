@@ -67,9 +67,9 @@ Public Class Form_Menu
 
         'DPI考慮したimageサイズ
         Dim 倍率 = 解像度倍数取得(Me)
-        Dim 変更 = My.Settings.MenuImageSize
-        変更 = New Size(変更.Width * 倍率, 変更.Height * 倍率)
-        ContextMenuStrip_Menu.ImageScalingSize = 変更
+        Dim imageサイズ = My.Settings.MenuImageSize
+        imageサイズ = New Size(imageサイズ.Width * 倍率, imageサイズ.Height * 倍率)
+        ContextMenuStrip_Menu.ImageScalingSize = imageサイズ
 
         マウス初期位置 = Cursor.Position
         ' Sets Moved and 25% opacity. The first Timer1 tick with the left button up fits the form
@@ -114,8 +114,7 @@ Public Class Form_Menu
         For Each ln In lns
             ' Blank lines are skipped, so a trailing line break adds no entry.
             If Not ln = "" Then
-                Dim o As New Menu項目(ln)
-                項目List.Add(o)
+                項目List.Add(New Menu項目(ln))
             End If
         Next
     End Sub
@@ -140,8 +139,7 @@ Public Class Form_Menu
         Next
 
         ' Always the last item, and 行の高さ counts it too.
-        Dim sp As New ToolStripSeparator With {.ForeColor = Color.Red}
-        ContextMenuStrip_Menu.Items.Add(sp)
+        ContextMenuStrip_Menu.Items.Add(New ToolStripSeparator With {.ForeColor = Color.Red})
 
         ' Screen position of the client area's top-left, where the strip is shown so it covers the
         ' form.
@@ -282,8 +280,7 @@ Public Class Form_Menu
     Private Sub MenuItem_MouseUp(sender As Object, e As MouseEventArgs)
         Dim i = DirectCast(sender, ToolStripMenuItem)
         i.Margin = New Padding(0)
-        Dim N = i.Name
-        選択index = Val(Mid(N, 5))
+        選択index = Val(Mid(i.Name, 5))
 
         Select Case e.Button
             Case MouseButtons.Right
@@ -334,7 +331,6 @@ Public Class Form_Menu
             シフト中 = False
         End If
         If Not DownItemName = i.Name Then
-            Dim N As Integer = Val(Mid(i.Name, 5))
             i.Margin = New Padding(0, 0, 0, 24)
             シフトitem = i
             シフト中 = True
@@ -405,8 +401,7 @@ Public Class Form_Menu
             ' conversion to screen.
             Dim v = 選択index * 行の高さ()
             Dim p As New Point(32, v)
-            p = .PointToScreen(p)
-            Return p
+            Return .PointToScreen(p)
         End With
     End Function
 
@@ -466,7 +461,6 @@ Public Class Form_Menu
         If 選択index < 0 Then Return
         Dim 項目 = 項目List(選択index)
         If 項目.機能記号 = "M" Then
-            Dim 項目名 = 項目.機能文字列
             Dim path = Get正式機能path(項目.機能文字列, "M")
             Menu編集(path)
         Else
@@ -490,7 +484,6 @@ Public Class Form_Menu
                 Case "_K", "_W", "_E"
                     リンク_テキスト編集(項目)
                 Case "M"
-                    Dim 項目名 = .機能文字列
                     Dim path = Get正式機能path(.機能文字列, "M")
                     Menu編集(path)
             End Select
@@ -517,7 +510,6 @@ Public Class Form_Menu
     End Function
 
     Private Sub リンク_テキスト編集(ByRef 項目 As Menu項目)
-        Dim ret = False
         Dim dlg As New Form_文章入力
         With dlg
             .Path = Get正式機能path(項目.機能文字列, B_Right(項目.機能記号, 1))
@@ -577,7 +569,6 @@ Public Class Form_Menu
     End Sub
 
     Private Sub ContextMenuStrip右クリック_Opening(sender As Object, e As CancelEventArgs) Handles ContextMenuStrip右クリック.Opening
-        Dim cn = ""
         ' With no entry selected (caption right-click), only close and settings stay visible.
         ' Paste is enabled only when the clipboard holds a menu entry.
         Dim 選択item = 選択index >= 0

@@ -32,10 +32,9 @@ Public Class Form_MsgBox
             ' A full-width space is appended so each line measures one character wider, leaving a
             ' margin; empty lines still add their height.
             Dim tsize As Size = TextRenderer.MeasureText(処理対象行 & "　", fnt)
-            Dim w As Integer = tsize.Width
             Height合計 += tsize.Height
 
-            最大幅 = Math.Max(最大幅, w)
+            最大幅 = Math.Max(最大幅, tsize.Width)
         Next
         ' Growth is measured against the designer text box, so the form can also shrink: three 20
         ' px lines give 60 + 16 - 84 = -8.

@@ -28,20 +28,18 @@ Public Class Formドラッグ表現
         Dim X起点() As Integer = {0, 1, 2, 1, 0, 2, 2, 0, 0}
         Dim Y起点() As Integer = {0, 0, 1, 2, 1, 0, 2, 2, 0}
         For n As Integer = 1 To 8
-            Dim lbl名 As String = "label" & n
-            Dim Labelct名 As Label = Me.Controls(lbl名)
-            Labelct名.Left = X起点(n) * width_2分の1
-            Labelct名.Top = Y起点(n) * width_2分の1
+            Dim ラベル As Label = Me.Controls("label" & n)
+            ラベル.Left = X起点(n) * width_2分の1
+            ラベル.Top = Y起点(n) * width_2分の1
 
         Next
     End Sub
     Public Sub 強調(n As Integer, 強調 As Boolean)
-        Dim lbl名 As String = "label" & n
-        Dim Labelct名 As Label = Me.Controls(lbl名)
+        Dim ラベル As Label = Me.Controls("label" & n)
         If 強調 Then
-            Labelct名.ForeColor = Color.Red
+            ラベル.ForeColor = Color.Red
         Else
-            Labelct名.ForeColor = If(n <= 4, Color.Blue, Color.FromArgb(128, 128, 255))
+            ラベル.ForeColor = If(n <= 4, Color.Blue, Color.FromArgb(128, 128, 255))
         End If
     End Sub
 

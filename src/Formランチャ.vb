@@ -236,15 +236,15 @@ Public Class Formランチャ
     ''' root "C:\L" and folder "C:\L\a\b" give "a▶b".
     ''' </summary>
     Private Sub タイトル設定()
-        Dim top As String
+        Dim title As String
         Dim nlen = Len(SettingsFolder_Launcher)
         If B_Left(ランチャフォルダ, nlen) = SettingsFolder_Launcher Then
-            top = Mid(ランチャフォルダ, nlen + 2)
+            title = Mid(ランチャフォルダ, nlen + 2)
         Else
-            top = ランチャフォルダ
+            title = ランチャフォルダ
         End If
-        top = Replace(top, "\", "▶")
-        Text = top
+        title = Replace(title, "\", "▶")
+        Text = title
     End Sub
 
     ''' <summary>
@@ -538,9 +538,8 @@ Public Class Formランチャ
     ''' + 2 = 512.
     ''' </summary>
     Private Function Get領域size(xn As Integer, yn As Integer) As Size
-        Dim areaSize = New Size((ボタンSize.Width + ボタン格子幅) * xn + ボタン格子幅,
-                                  (ボタンSize.Height + ボタン格子幅) * yn + ボタン格子幅)
-        Return areaSize
+        Return New Size((ボタンSize.Width + ボタン格子幅) * xn + ボタン格子幅,
+                        (ボタンSize.Height + ボタン格子幅) * yn + ボタン格子幅)
     End Function
     ''' <summary>
     ''' A button's Name holds its slot index, which ButtonNameVal reads back. Empty cells draw text
@@ -1375,9 +1374,9 @@ Public Class Formランチャ
     End Sub
     Private Sub Joho_moveix(古ix As Integer, 新ix As Integer)
         If 古ix < 0 Then Exit Sub
-        Dim temp = FileNames(古ix)
+        Dim filename = FileNames(古ix)
         SetFileName(古ix, "")
-        SetFileName(新ix, temp)
+        SetFileName(新ix, filename)
         Window最低限size再構成()
     End Sub
     Private Function ButtonNameVal(s As Object) As Integer
@@ -1626,11 +1625,11 @@ Public Class Formランチャ
     End Function
     Private Sub RenameIconFile(fileName As String, newFileName As String)
         Dim iconfile = GetIconFilePath(fileName)
-        Dim jconfile = GetIconFilePath(newFileName)
+        Dim newIconfile = GetIconFilePath(newFileName)
         If File.Exists(iconfile) Then
 
             Try
-                My.Computer.FileSystem.MoveFile(iconfile, jconfile, False)
+                My.Computer.FileSystem.MoveFile(iconfile, newIconfile, False)
             Catch ex As Exception
             End Try
         End If
@@ -1682,21 +1681,21 @@ Public Class Formランチャ
                 x = (iconSize - w) * 0.5
             End If
         End With
-        Dim rsports2 As New Bitmap(iconSize, iconSize)
-        Dim g As Graphics = Graphics.FromImage(rsports2)
+        Dim newBmp As New Bitmap(iconSize, iconSize)
+        Dim g As Graphics = Graphics.FromImage(newBmp)
         g.Clear(Color.Transparent)
         g.InterpolationMode = InterpolationMode.High
         g.DrawImage(oldBmp, x, y, w, h) ' 引数(Bitmap,X座標,Y座標,幅,高さ)
         g.Dispose()
         Try
             Dim format As ImageFormat = ImageFormat.Png
-            rsports2.Save(makeFilePath, format)
+            newBmp.Save(makeFilePath, format)
         Catch ex As Exception
-            rsports2.Dispose()
+            newBmp.Dispose()
             oldBmp.Dispose()
             Return False
         End Try
-        rsports2.Dispose()
+        newBmp.Dispose()
         oldBmp.Dispose()
         Return True
     End Function
@@ -1717,9 +1716,9 @@ Public Class Formランチャ
     Private Sub CopyIconFile(ByVal 元path As String, 先path As String, moveMode As Boolean)
         Try
             Dim iconPath As String = GetIconFilePath(先path)
-            Dim dddd As String = Path.GetDirectoryName(元path)
-            If dddd = ランチャフォルダ Then Exit Sub
-            Dim iconFrom As String = dddd + "\" + GetIconFileName(元path)
+            Dim 元フォルダ As String = Path.GetDirectoryName(元path)
+            If 元フォルダ = ランチャフォルダ Then Exit Sub
+            Dim iconFrom As String = 元フォルダ + "\" + GetIconFileName(元path)
             If File.Exists(iconFrom) = False Then Exit Sub
             If moveMode Then
                 IO.File.Move(iconFrom, iconPath)
@@ -1803,7 +1802,7 @@ Public Class Formランチャ
         Dim doobj As New DataObject
         ' A StringCollection, which Mono's GetFileDropList reads back and Windows stores as a file list.
         doobj.SetFileDropList(New Collections.Specialized.StringCollection From {path})
-        Dim bt() As Byte = {2, 0, 0, 0}
+        Dim bt() As Byte = {DragDropEffects.Move, 0, 0, 0}
         Dim ms = New MemoryStream(bt)
         doobj.SetData("Preferred DropEffect", ms)
         Clipboard.SetDataObject(doobj)
@@ -1905,10 +1904,8 @@ Public Class Formランチャ
                 End If
             End If
         End If
-        Dim i2 As Integer
         For i1 = dn + 1 To 100
-            i2 = i1
-            Dim path2 = f & "\" & nam & "(" & i2 & ")" & a.K拡張子
+            Dim path2 = f & "\" & nam & "(" & i1 & ")" & a.K拡張子
             If IO_Exist(path2, isdir) = False Then Return path2
         Next
         Return ""
@@ -1997,7 +1994,7 @@ Public Class Formランチャ
     Private Sub MenuBottons_DragDrop(sender As Object, e As DragEventArgs)
         Dropされた = True
         Dim ix As Integer = ButtonNameVal(sender)
-        Dim オリジナルをアイコンで使う = GetFilename(ix)
+        Dim ドロップ先file = GetFilename(ix)
         Dim DropedPath As String
         Dim newfile As String
         Try
@@ -2009,23 +2006,23 @@ Public Class Formランチャ
         End Try
 
         ' Over a folder item the drop goes into that folder, and the cell keeps the folder.
-        Dim フォルダへ As Boolean = IsDir(オリジナルをアイコンで使う)
+        Dim フォルダへ As Boolean = IsDir(ドロップ先file)
         If Path.GetDirectoryName(DropedPath) = ランチャフォルダ AndAlso Not フォルダへ Then
             Joho_move(newfile, ix)
             Exit Sub
         End If
         If Is画像拡張子(DropedPath) Then
-            If オリジナルをアイコンで使う <> "" Then
+            If ドロップ先file <> "" Then
                 If e.Effect = DragDropEffects.Copy Then
-                    PngIconCopy(DropedPath, GetIconFilePath(オリジナルをアイコンで使う), ボタンiconSize)
+                    PngIconCopy(DropedPath, GetIconFilePath(ドロップ先file), ボタンiconSize)
                     SetMenuButton(ix)
                     Exit Sub
                 End If
             End If
         End If
-        If フォルダへ Then newfile = Path.Combine(オリジナルをアイコンで使う, newfile)
+        If フォルダへ Then newfile = Path.Combine(ドロップ先file, newfile)
         If e.Data.GetDataPresent("UniformResourceLocator") Then
-            newfile = DragDromSubURL(If(フォルダへ, GetFilePath(オリジナルをアイコンで使う), ランチャフォルダ), e)
+            newfile = DragDromSubURL(If(フォルダへ, GetFilePath(ドロップ先file), ランチャフォルダ), e)
         Else
             newfile = DragDropSub(DropedPath, newfile, e.Effect)
             If Is画像拡張子(DropedPath) Then PngIconCopy(DropedPath, GetIconFilePath(newfile), ボタンiconSize)
@@ -2203,14 +2200,14 @@ Public Class Formランチャ
         If path = "" Then Exit Sub
         Select Case IO.Path.GetExtension(path).ToLower
             Case ".utf8"
-                Dim cippai As New C_機能file名解釈(path)
-                Select Case cippai.機能記号
+                Dim cf As New C_機能file名解釈(path)
+                Select Case cf.機能記号
                     Case "E", "K", "W", "L"
                         設定登録_テキスト(path)
                     Case "M"
                         設定登録_メニュー(path)
                     Case Else
-                        If Isリンク機能(cippai.機能記号) Then
+                        If Isリンク機能(cf.機能記号) Then
                             Dim s = Get正式バス(TextReadUtf8(path))
                             File編集(s)
                         End If

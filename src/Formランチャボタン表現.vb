@@ -88,8 +88,7 @@ Public Class Formランチャボタン表現
     ''' </summary>
     Private Function GetIconImage(IconSize As Integer) As Image
         Dim iSiz = IconSize * 解像度倍数
-        Dim im2 As Image = New Bitmap(My.Resources.folder64, New Size(iSiz, iSiz))
-        Return im2
+        Return New Bitmap(My.Resources.folder64, New Size(iSiz, iSiz))
 
     End Function
 
@@ -107,10 +106,10 @@ Public Class Formランチャボタン表現
         Button背景色1.FlatStyle = sty
         Button背景色2.FlatStyle = sty
         Button背景色3.FlatStyle = sty
-        Dim f = (sty = FlatStyle.Flat)
-        Label_Flat枠幅.Visible = f
-        NumericUpDown_Flat枠幅.Visible = f
-        Button枠色.Visible = f
+        Dim isFlat = (sty = FlatStyle.Flat)
+        Label_Flat枠幅.Visible = isFlat
+        NumericUpDown_Flat枠幅.Visible = isFlat
+        Button枠色.Visible = isFlat
 
         色ボタン設定()
 
@@ -136,7 +135,6 @@ Public Class Formランチャボタン表現
         With ボタン情報
             b.BackColor = .backColor0
             b.FlatAppearance.BorderColor = .枠色
-            b.FlatAppearance.BorderSize = .枠幅
             b.FlatAppearance.BorderSize = .枠幅
         End With
     End Sub
@@ -362,8 +360,7 @@ Public Class Formランチャボタン表現
     End Sub
 
     Private Sub テキスト設定()
-        Dim t = ComboBoxサンプルテキスト.Text
-        Buttonサンプル.Text = t
+        Buttonサンプル.Text = ComboBoxサンプルテキスト.Text
     End Sub
 
     Private Sub CheckBoxスペースで改行_CheckedChanged(sender As Object, e As EventArgs)
@@ -376,8 +373,7 @@ Public Class Formランチャボタン表現
         Buttonサンプル.FlatAppearance.BorderSize = ボタン情報.枠幅
         色ボタン設定()
         ' A width of 0 draws no border, so the border colour button is hidden.
-        Dim f = (ボタン情報.枠幅 > 0)
-        Button枠色.Visible = f
+        Button枠色.Visible = (ボタン情報.枠幅 > 0)
         適用依頼()
     End Sub
 
@@ -385,8 +381,7 @@ Public Class Formランチャボタン表現
     ''' For example, 100 x 50 at a multiple of 2 gives 200 x 100.
     ''' </summary>
     Private Function Size計算(siz As Size) As Size
-        Dim s2 As New Size(siz.Width * 解像度倍数, siz.Height * 解像度倍数)
-        Return s2
+        Return New Size(siz.Width * 解像度倍数, siz.Height * 解像度倍数)
     End Function
 
     Private Sub Button閉じる_Click(sender As Object, e As EventArgs)
@@ -401,8 +396,7 @@ Public Class Formランチャボタン表現
     ''' </summary>
     Private Sub 保存()
         Dim 定義名 = ComboBox定義名.Text
-        Dim ex = ボタン情報.Exist(定義名)
-        If Not ex Then
+        If Not ボタン情報.Exist(定義名) Then
             If MsgBoxOkCancel("ボタン定義「" & 定義名 & "」を新規追加します", "追加確認") = DialogResult.OK Then
                 ボタン情報.書込(定義名)
                 ボタン情報.SetComboBox(ComboBox定義名)
@@ -457,8 +451,7 @@ Public Class Formランチャボタン表現
     ''' Opens the folder that holds the definition files.
     ''' </summary>
     Private Sub Buttonボタン定義_Click(sender As Object, e As EventArgs) Handles Buttonボタン定義.Click
-        Dim dir = SettingsFolder_LauncherButtonDef
-        ProcessStart(dir)
+        ProcessStart(SettingsFolder_LauncherButtonDef)
     End Sub
 
     ''' <summary>

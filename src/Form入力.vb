@@ -34,7 +34,7 @@ Public Class Form入力
     Private 項目ix As Integer
     Private 項目items() As String
 
-    Private AnchorStyles_Top As AnchorStyles = AnchorStyles.Top
+    Private 縦Anchor As AnchorStyles = AnchorStyles.Top
 
     Private Const C_TextBox = "T"
     Private Const C_ComboBox = "C"
@@ -95,10 +95,10 @@ Public Class Form入力
         sizeY = Font高 + 7
         行間 = Font高 + 12
         For i = 0 To 項目数 - 1
-            Dim linDatas = 項目s(i).名前
+            Dim 名前 = 項目s(i).名前
             ' Names starting with "_" get no label and do not count toward the label width.
-            If B_Left(linDatas, 1) <> "_" Then
-                MaxLabelWide = Math.Max(MaxLabelWide, RenderWidth(linDatas))
+            If B_Left(名前, 1) <> "_" Then
+                MaxLabelWide = Math.Max(MaxLabelWide, RenderWidth(名前))
             End If
         Next
         LocationX0 = LabelX0 + MaxLabelWide
@@ -106,7 +106,7 @@ Public Class Form入力
         MaxX = TextWide
 
         SuspendLayout()
-        AnchorStyles_Top = AnchorStyles.Top
+        縦Anchor = AnchorStyles.Top
         LocationY = 16
         For 項目ix = 0 To 項目数 - 1
             項目 = 項目s(項目ix)
@@ -223,7 +223,7 @@ Public Class Form入力
             .Size = New Size(MaxLabelWide, sizeY)
             .Location = New Point(LabelX0, LocationY)
             .TextAlign = ContentAlignment.MiddleLeft
-            .Anchor = AnchorStyles_Top Or AnchorStyles.Left
+            .Anchor = 縦Anchor Or AnchorStyles.Left
         End With
         Controls.Add(lbl)
     End Sub
@@ -232,22 +232,20 @@ Public Class Form入力
         Dim ctrl As Label = New Label
         With ctrl
             .Text = 記憶値
-            .Anchor = AnchorStyles_Top Or AnchorStyles.Left Or AnchorStyles.Right
+            .Anchor = 縦Anchor Or AnchorStyles.Left Or AnchorStyles.Right
             .Size = GetSize(.Text)
         End With
         Ctrl共通set(ctrl)
     End Sub
 
     Private Function GetSize(txt As String) As Size
-        Dim sz = New Size(RenderWidth(" " + txt), sizeY)
-        Return sz
+        Return New Size(RenderWidth(" " + txt), sizeY)
     End Function
 
     Private Function GetSize(wid As Int32) As Size
         ' Zero means the full text column.
         If wid = 0 Then wid = TextWide
-        Dim sz = New Size(wid, sizeY)
-        Return sz
+        Return New Size(wid, sizeY)
     End Function
 
     Private Sub Ctrl_link()
@@ -257,7 +255,7 @@ Public Class Form入力
         If txt = "" Then txt = 項目item(0)
         With ctrl
             .Text = txt
-            .Anchor = AnchorStyles_Top Or AnchorStyles.Left Or AnchorStyles.Right
+            .Anchor = 縦Anchor Or AnchorStyles.Left Or AnchorStyles.Right
             .Size = GetSize(txt)
             .ForeColor = Color.Blue
         End With
@@ -289,7 +287,7 @@ Public Class Form入力
         With ctrl
             .Text = txt
             .UseVisualStyleBackColor = True
-            .Anchor = AnchorStyles_Top Or AnchorStyles.Left
+            .Anchor = 縦Anchor Or AnchorStyles.Left
             .Size = GetSize(.Text)
         End With
         Ctrl共通set(ctrl)
@@ -304,8 +302,7 @@ Public Class Form入力
     End Sub
 
     Private Sub Button_Clicked(sender As Object, e As EventArgs)
-        Dim n As String = Mid(CStr(sender.name), 5)
-        副文呼出し(n)
+        副文呼出し(Mid(CStr(sender.name), 5))
     End Sub
     ''' <summary>
     ''' Input is copied into script variables first so the called procedure sees it. Variables are
@@ -332,7 +329,7 @@ Public Class Form入力
 
         Dim ctrl As New PictureBox
         With ctrl
-            .Anchor = AnchorStyles_Top Or AnchorStyles.Left
+            .Anchor = 縦Anchor Or AnchorStyles.Left
             .Size = New Size(w, h)
             .SizeMode = PictureBoxSizeMode.Zoom
             If Is画像拡張子(picpath) Then
@@ -358,8 +355,7 @@ Public Class Form入力
         Dim picBox = CType(sender, PictureBox)
         Dim ファイル = DragDropFile(e)
         picBox.Text = ファイル
-        Dim pic As New Bitmap(ファイル)
-        SetPictureBoxImage(picBox, pic)
+        SetPictureBoxImage(picBox, New Bitmap(ファイル))
 
         Dim ix = Val(Mid(CType(sender.name, String), 2))
         Dim 項目 = 項目s(ix)
@@ -447,13 +443,12 @@ Public Class Form入力
             Case Else
                 Return 値 * 解像倍率
         End Select
-        Dim txt = New String(文字, 値)
-        Return RenderWidth(txt)
+        Return RenderWidth(New String(文字, 値))
     End Function
 
     Private Sub TextBox_KeyPress(sender As Object, e As KeyPressEventArgs)
         ' Enter キーが押され取得場合判断
-        If e.KeyChar = ChrW(13) Then
+        If e.KeyChar = ControlChars.Cr Then
             ' Enter is swallowed and only moves focus to OK; it does not close the dialog.
             e.Handled = True
             ButtonOK.Select()
@@ -472,7 +467,7 @@ Public Class Form入力
             .Size = New Size(TextWide, sizeY)
             ' Only the first multi-line box stretches with the window height; later ones follow
             ' the bottom edge.
-            If AnchorStyles_Top = AnchorStyles.Top Then
+            If 縦Anchor = AnchorStyles.Top Then
                 .Anchor = AnchorStyles.Top Or AnchorStyles.Bottom Or AnchorStyles.Left Or AnchorStyles.Right
             Else
                 .Anchor = AnchorStyles.Bottom Or AnchorStyles.Left Or AnchorStyles.Right
@@ -486,11 +481,11 @@ Public Class Form入力
         LocationY += (sizeY + Font高 * 0.5 - 行間)
         ' Every later control anchors to the bottom, so it moves with the window edge while the
         ' multi-line box stretches.
-        AnchorStyles_Top = AnchorStyles.Bottom
+        縦Anchor = AnchorStyles.Bottom
     End Sub
 
     Private Function GetAnchor() As AnchorStyles
-        Return AnchorStyles_Top Or AnchorStyles.Left Or AnchorStyles.Right
+        Return 縦Anchor Or AnchorStyles.Left Or AnchorStyles.Right
     End Function
 
     Private Sub Ctrl_ComboBox()
@@ -521,7 +516,7 @@ Public Class Form入力
             With rb
                 .Name = "C" + CStr(項目ix) + "_" + CStr(i)
                 .Font = フォント
-                .Anchor = AnchorStyles_Top Or AnchorStyles.Left
+                .Anchor = 縦Anchor Or AnchorStyles.Left
                 ' A button starts checked when its text equals the stored value.
                 ' GetValueOfRadioButton returns the checked text, or "" when none is checked.
                 .Checked = (記憶値 = 項目)
@@ -560,7 +555,7 @@ Public Class Form入力
     End Sub
 
     Private Sub RadioSetColor(r As RadioButton)
-        With CType(r, RadioButton)
+        With r
             If .Checked Then
                 .ForeColor = System.Drawing.Color.Black
                 .BackColor = Color.LightBlue
@@ -603,7 +598,7 @@ Public Class Form入力
             .Minimum = iStart
             .Maximum = iEnd
             .Value = iVal
-            .Anchor = AnchorStyles.Left Or AnchorStyles_Top
+            .Anchor = AnchorStyles.Left Or 縦Anchor
             ' The width fits the digits of Maximum; sizeY is added for the spin buttons.
             Dim wide As Int32 = TextRenderer.MeasureText(.Maximum.ToString(), フォント).Width
             .Size = New Size(wide + sizeY, sizeY)
@@ -638,7 +633,7 @@ Public Class Form入力
         End If
         Dim Ctrl As New DateTimePicker
         With Ctrl
-            .Anchor = AnchorStyles.Left Or AnchorStyles_Top
+            .Anchor = AnchorStyles.Left Or 縦Anchor
             .Format = DateTimePickerFormat.Custom
             .Value = 初期値
         End With

@@ -58,8 +58,6 @@ Public Class Form機能リスト選択
 
     Public Sub 機能定義名のcomboBox設定()
 
-        Dim MKB As Integer = Len(SettingsFolder_Base) + 2
-
         Dim キーコード送信表示y As Boolean = CheckBoxキーコード送信.Checked
         Dim 語句貼付表示y As Boolean = CheckBox語句貼付.Checked
         Dim 実行処理表示y As Boolean = CheckBox実行処理.Checked
@@ -138,9 +136,8 @@ exitTag:
         Dim backColor = Color.White
 
         Dim itemHeight = ListBox1.ItemHeight
-        Dim brush As Brush = Nothing
 
-        'aaa選択aaa
+        '選択中の項目は背景色を変える
         If (e.State And DrawItemState.Selected) = DrawItemState.Selected Then
             backColor = 色混合(backColor, Color.LightBlue)
         End If

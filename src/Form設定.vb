@@ -16,7 +16,7 @@ Public Class Form設定
         TextBox_アプリ別.Text = ProcessNameを取得する(hwnd)
         TextBox_アプリクラス別.Text = GetClassName(hwnd)
         'GetAncestor: Retrieves the handle to the ancestor of the specified window. 最上位窓の取得(2)
-        Dim p As IntPtr = GetAncestor(hwnd, 2UI)
+        Dim p As IntPtr = GetAncestor(hwnd, Win32API.GA_ROOT)
         ' The title comes from the top-level ancestor, while program and class come from hwnd
         ' itself, so a child control under the pointer still shows its main window's title.
         TextBox_タイトル別.Text = GetWindowText(p)
@@ -78,7 +78,7 @@ Public Class Form設定
         Me.Close()
         Form1.Close()
     End Sub
-    Private Sub Butto基本設定_Click(sender As Object, e As EventArgs) Handles Button基本設定.Click
+    Private Sub Button基本設定_Click(sender As Object, e As EventArgs) Handles Button基本設定.Click
         ' TopMost is dropped so the opened window can come in front; the Activated handler turns
         ' it back on.
         Me.TopMost = False

@@ -11,11 +11,9 @@ Public Class Form設定MB管理
     End Sub
 
     Private Sub ListBox1_SelectedIndexChanged(sender As Object, e As EventArgs) Handles ListBox1.SelectedIndexChanged
-        Dim index As Integer = ListBox1.SelectedIndex
-
         ' The edit and delete buttons show only while an entry is selected; the index is -1 when
         ' none is.
-        Dim sw As Boolean = index >= 0
+        Dim sw As Boolean = ListBox1.SelectedIndex >= 0
         Button削除.Visible = sw
         Button編集.Visible = sw
     End Sub

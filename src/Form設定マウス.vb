@@ -117,7 +117,6 @@ Public Class Form設定マウス
         Dim strText As String = listData.list表現
         Dim strText_機能記号 As String = listData.機能記号
 
-        Dim str As String = strText
         '項目の描画
         Dim rcItem As Rectangle = e.Bounds
         Dim x As Integer = rcItem.X, y As Integer = rcItem.Y,
@@ -126,8 +125,6 @@ Public Class Form設定マウス
         Dim ForeColor As Color = enableItemColor
         Dim BackColor As Color = disableItemBackColor
         Dim textHeight As Integer = ListBox定義リスト.ItemHeight
-
-        Dim backBrush As Brush = Nothing
 
         If (e.State And DrawItemState.Selected) = DrawItemState.Selected Then
             '選択されている場合は、戻り値により色を変える
@@ -147,7 +144,7 @@ Public Class Form設定マウス
         End If
 
         Dim foreBrush As New SolidBrush(ForeColor)
-        e.Graphics.DrawString(str, e.Font, foreBrush,
+        e.Graphics.DrawString(strText, e.Font, foreBrush,
                               New RectangleF(CSng(x2), CSng(y + 1), CSng(w - 2), CSng(h - 1)))
         foreBrush.Dispose()
 
@@ -211,7 +208,7 @@ Public Class Form設定マウス
         Dim bot As Integer = obd.GetBot
         Dim drg As Integer = obd.GetDrg
 
-        Shit類CheckByInt(opt)
+        Shift類CheckByInt(opt)
         ' bot and drg are used directly as combo indices, so they must be within the loaded item
         ' counts.
         ComboBoxボタン.SelectedIndex = bot
@@ -271,7 +268,7 @@ Public Class Form設定マウス
         設定登録の表記反映()
     End Sub
     Private Sub 設定登録の表記反映()
-        Dim opt As Integer = Shit類CheckedToInt()
+        Dim opt As Integer = Shift類CheckedToInt()
         Dim bot As Integer = ComboBoxボタン.SelectedIndex
         Dim drg As Integer = ComboBoxジェスチャー.SelectedIndex
 
@@ -319,7 +316,7 @@ Public Class Form設定マウス
     End Sub
 
     Private Sub ListBox定義リストの選択()
-        Dim opt As Integer = Shit類CheckedToInt()
+        Dim opt As Integer = Shift類CheckedToInt()
         Dim bot As Integer = ComboBoxボタン.SelectedIndex
         Dim drg As Integer = ComboBoxジェスチャー.SelectedIndex
 
@@ -426,7 +423,7 @@ Public Class Form設定マウス
 
     Private Sub 設定登録()
 
-        Dim opt As Integer = Shit類CheckedToInt()
+        Dim opt As Integer = Shift類CheckedToInt()
         Dim bot As Integer = ComboBoxボタン.SelectedIndex
         Dim drg As Integer = ComboBoxジェスチャー.SelectedIndex
         ' Nothing is stored until both a button and a gesture are chosen.
@@ -501,22 +498,21 @@ Public Class Form設定マウス
     '
     ' shift 他の選択関数
     '
-    Private Sub Shit類CheckByInt(opt As Integer)
+    Private Sub Shift類CheckByInt(opt As Integer)
         CheckBox_Shift.Checked = (opt And 1) = 1
         CheckBox_Ctrl.Checked = (opt And 2) = 2
         CheckBox_Alt.Checked = (opt And 4) = 4
     End Sub
 
-    Private Function Shit類CheckedToString() As String
-        Dim idx As Integer = Shit類CheckedToInt()
-        Return Opt名(idx)
+    Private Function Shift類CheckedToString() As String
+        Return Opt名(Shift類CheckedToInt())
     End Function
 
     ''' <summary>
-    ''' Bit flags: Shift=1, Ctrl=2, Alt=4. Example: Shift+Alt gives 5. Shit類CheckByInt is the
+    ''' Bit flags: Shift=1, Ctrl=2, Alt=4. Example: Shift+Alt gives 5. Shift類CheckByInt is the
     ''' inverse and must use the same bits.
     ''' </summary>
-    Private Function Shit類CheckedToInt() As Integer
+    Private Function Shift類CheckedToInt() As Integer
         Dim idx As Integer = 0
         If CheckBox_Shift.Checked Then idx = 1
         If CheckBox_Ctrl.Checked Then idx += 2
@@ -590,12 +586,11 @@ Public Class Form設定マウス
     End Sub
 
     Private Function 機能種別のselected記号() As String
-        Dim idx As Integer = ComboBox機能種別.SelectedIndex
-        Return IxTo記号(idx)
+        Return IxTo記号(ComboBox機能種別.SelectedIndex)
     End Function
 
     Private Sub 逆select()
-        Dim opt As Integer = Shit類CheckedToInt()
+        Dim opt As Integer = Shift類CheckedToInt()
         Dim bot As Integer = ComboBoxボタン.SelectedIndex
         Dim drg As Integer = ComboBoxジェスチャー.SelectedIndex
 
@@ -776,7 +771,7 @@ Public Class Form設定マウス
 
     Private Sub 更新依頼()
         ' An edit shows the register button again, but never for 登録禁止 (＊ with the plain left button).
-        Button設定登録.Visible = Not (設定名 = "＊" AndAlso Shit類CheckedToInt() = 0 AndAlso ComboBoxボタン.SelectedIndex = 2 AndAlso ComboBoxジェスチャー.SelectedIndex = 0)
+        Button設定登録.Visible = Not (設定名 = "＊" AndAlso Shift類CheckedToInt() = 0 AndAlso ComboBoxボタン.SelectedIndex = 2 AndAlso ComboBoxジェスチャー.SelectedIndex = 0)
     End Sub
 
     '   Help

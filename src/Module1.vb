@@ -11,8 +11,7 @@ Module Module1
 
     Public FmDrg As Formドラッグ表現
     Public Sub 初期データread()
-        Dim foldername = GetSettingsFolder()
-        SettingFolder_設定(foldername)
+        SettingFolder_設定(GetSettingsFolder())
     End Sub
     Private Function GetSettingsFolder() As String
         ' Exactly one command line argument is taken as the settings folder. With any other count
@@ -307,8 +306,7 @@ Module Module1
         r2.Location = fm.Location - New Size(0, 8)
         r2.Size = fm.Size + New Size(0, 40)
 
-        Dim p As Point = Windows.Forms.Cursor.Position
-        Return r2.Contains(p)
+        Return r2.Contains(Windows.Forms.Cursor.Position)
 
     End Function
     '''://////////////////////////////////////////////////////////////////////		
@@ -330,8 +328,7 @@ Module Module1
     End Sub
     ''''://////////////////////////////////////////////////////////////////////		
     Public Sub Formをマウス位置に配置(ByVal fm As Form, ByVal 相対point As Point)
-        Dim p As Point = Windows.Forms.Cursor.Position - CType(相対point, Size)
-        fm.Location = p
+        fm.Location = Windows.Forms.Cursor.Position - CType(相対point, Size)
         Formを画面内に収める(fm)
 
 
@@ -365,8 +362,7 @@ Module Module1
         マウスカーソル位置指定(c相対位置)
     End Sub
     Public Sub マウスカーソル位置指定(ByVal c As Control, ByVal 相対位置 As Point)
-        Dim p As Point = c.PointToScreen(相対位置)
-        マウスカーソル位置指定(p)
+        マウスカーソル位置指定(c.PointToScreen(相対位置))
     End Sub
     '''://////////////////////////////////////////////////////////////////////		
     Public Sub マウスカーソル位置指定(ByVal 位置 As Point)
@@ -701,8 +697,7 @@ Module Module1
 
         Dim monitorRc(Screen.AllScreens.Length - 1) As Rectangle
         For i As Integer = 0 To Screen.AllScreens.Length - 1
-            Dim scr As Screen = Screen.AllScreens(i)
-            monitorRc(i) = scr.Bounds
+            monitorRc(i) = Screen.AllScreens(i).Bounds
         Next i
 
 
@@ -765,27 +760,27 @@ Module Module1
     ''' </summary>
     Private Function 該当monitor検索(ByRef rec() As Rectangle, 元rec As Rectangle, 指示方向 As String) As Integer
 
-        Dim vertical As Boolean
+        Dim horizontal As Boolean
         Dim plus As Boolean
         Select Case 指示方向
             Case "↑"
-                vertical = False
+                horizontal = False
                 plus = False
             Case "↓"
-                vertical = False
+                horizontal = False
                 plus = True
             Case "←"
-                vertical = True
+                horizontal = True
                 plus = False
             Case "→"
-                vertical = True
+                horizontal = True
                 plus = True
             Case Else
                 Return -1
         End Select
 
         ' Start value for the minimum, so a monitor scoring 999999 or more is never chosen.
-        Dim MahiagariPoint_Min As Integer = 999999
+        Dim Score_Min As Integer = 999999
         Dim result As Integer = -1
         For i As Integer = 0 To rec.Length - 1
             Dim rec2 As Rectangle = rec(i)
@@ -793,27 +788,27 @@ Module Module1
             Dim 移動量x As Integer = rec2.Left - 元rec.Left
             Dim 移動量y As Integer = rec2.Top - 元rec.Top
 
-            Dim 移動量 As Integer = If(vertical, 移動量x, 移動量y)
+            Dim 移動量 As Integer = If(horizontal, 移動量x, 移動量y)
             Dim within As Boolean = If(plus, 移動量 > 0, 移動量 < 0)
             If within Then
-                Dim 移動量上 As Integer = Math.Abs(移動量x)
-                Dim 移動量下 As Integer = Math.Abs(移動量y)
+                Dim 距離x As Integer = Math.Abs(移動量x)
+                Dim 距離y As Integer = Math.Abs(移動量y)
 
                 ' The offset across the direction of travel weighs four times the offset along it,
                 ' so a monitor in line wins over a nearer diagonal one. Moving right, a monitor at
                 ' dx=1920, dy=0 scores 1920, while one at dx=1920, dy=1080 scores
                 ' 1920+4*1080=6240.
-                Dim MahiagariPoint As Integer
-                If vertical Then
-                    MahiagariPoint = 移動量上 + 移動量下 * 4
+                Dim Score As Integer
+                If horizontal Then
+                    Score = 距離x + 距離y * 4
 
                 Else
-                    MahiagariPoint = 移動量下 + 移動量上 * 4
+                    Score = 距離y + 距離x * 4
 
                 End If
 
-                If MahiagariPoint < MahiagariPoint_Min Then
-                    MahiagariPoint_Min = MahiagariPoint
+                If Score < Score_Min Then
+                    Score_Min = Score
                     result = i
                 End If
             End If

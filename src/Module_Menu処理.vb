@@ -88,7 +88,7 @@ Module Module_Menu処理
             ' Only the last item's colour is kept, so a second call before 戻す loses the first.
             Me.TsmiSave = tsmi
             Me.BackColor = tsmi.BackColor
-            tsmi.BackColor = Color.FromArgb(CInt(&HFF80E0D0))
+            tsmi.BackColor = Color.FromArgb(&HFF80E0D0)
         End Sub
 
         Public Sub 戻す()

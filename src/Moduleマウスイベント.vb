@@ -206,14 +206,14 @@ Module Moduleマウスイベント
             If Pop起動中 Then Return False
             Dim Pname As String = ""
             Dim WNDtext As String = ""
-            Dim CLAScname As String = ""
+            Dim ClassName As String = ""
             Dim hwnd1 As IntPtr
             hwnd1 = マウス位置のhWnd()
             If hwnd1 = 0 Then Return False
             Pname = ProcessNameを取得する(hwnd1)
-            CLAScname = GetClassName(hwnd1)
+            ClassName = GetClassName(hwnd1)
             ' Any window of class SysListView32 sets this flag.
-            PBK_IsDisktop = (CLAScname = "SysListView32")
+            PBK_IsDisktop = (ClassName = "SysListView32")
             Dim root As IntPtr = GetAncestor(hwnd1, Win32API.GA_ROOT)
 
             ' The title comes from the child window under the pointer, not from the root.
@@ -223,14 +223,14 @@ Module Moduleマウスイベント
             ' The left button records the pointed window before any setting is checked, whether or
             ' not a match follows.
             If bot = 2 Then ランチャ_hWnd = hwnd1
-            If FM設定呼出_isOpen Then FM設定呼出.情報表示する(CLAScname, WNDtext, Pname)
+            If FM設定呼出_isOpen Then FM設定呼出.情報表示する(ClassName, WNDtext, Pname)
 
             Dim opt As Integer
             opt = 現在のシフト状態獲得()
             ' Lookup order, where the first hit wins: process plus class of the child window, then
             ' process plus title, then the process alone, then the "＊" wildcard key.
-            If CLAScname <> "" Then
-                If 設定有無調査(hwnd1, Pname + "_C_" + CLAScname, opt, bot) Then Return 設定有り()
+            If ClassName <> "" Then
+                If 設定有無調査(hwnd1, Pname + "_C_" + ClassName, opt, bot) Then Return 設定有り()
             End If
             ' From here on PBK_hWnd receives the root window. A class match keeps the child window
             ' instead.

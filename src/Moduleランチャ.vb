@@ -15,8 +15,7 @@ Module Moduleランチャ
     ''' places it at the pointer, and closes it with a message when the folder is missing.
     ''' </summary>
     Public Sub OpenLauncher(text As String)
-        Dim f As New Formランチャ
-        With f
+        With New Formランチャ
             .Owner = Form1
             .ランチャフォルダ = GetLauncherFolderPath(text)
             .ランチャフォルダ履歴 = New List(Of String)

@@ -29,8 +29,7 @@ Module Module呼出
     ''' 設定種別 indexes the comma-separated resource list, so it must be within its count.
     ''' </summary>
     Public Function Get設定種別名(設定種別 As Integer) As String
-        Dim a = Split(My.Resources.設定種別名, ",")
-        Return a(設定種別)
+        Return Split(My.Resources.設定種別名, ",")(設定種別)
     End Function
 
     Public Sub 共通呼び出し設定()
@@ -82,8 +81,7 @@ Module Module呼出
     ''' </summary>
     Public Sub Ks_ReadAll()
         KeyButtons.Clear()
-        Dim folder = Module1.SettingsFolder_KeyButton
-        Dim files = IO.Directory.GetFiles(folder)
+        Dim files = IO.Directory.GetFiles(Module1.SettingsFolder_KeyButton)
         For Each fpath As String In files
             ' Only ".utf8" is stripped, so a name holding a dot, such as a title with a file name,
             ' loads whole.
@@ -189,8 +187,7 @@ Module Module呼出
             For Each line As String In a
                 Dim ls = New 行read(line)
                 If Not ls.OKdata Then Continue For
-                Dim kobd = ls.OBD
-                P機能(kobd) = ls.S表示と機能
+                P機能(ls.OBD) = ls.S表示と機能
             Next
         End Sub
         ''' <summary>
@@ -199,8 +196,7 @@ Module Module呼出
         ''' </summary>
         Public Sub Write(pname As String)
             Dim dataBuilder = New Text.StringBuilder
-            Dim tp = P機能.Keys
-            For Each k As OptBotDrg In tp
+            For Each k As OptBotDrg In P機能.Keys
                 dataBuilder.Append(To行string(k))
             Next
             Dim fn = GetPath(pname)
@@ -226,18 +222,14 @@ Module Module呼出
         Public Function ToOptBotDrg(optbot As String, drg名 As String) As OptBotDrg
             Dim bot = Right(optbot, Bot名Len)
             Dim Opt = Left(optbot, Len(optbot) - Bot名Len)
-            Dim key As New OptBotDrg(Opt名toi(Opt), Bot名toi(bot), Drg文字toIx(drg名))
-            Return key
+            Return New OptBotDrg(Opt名toi(Opt), Bot名toi(bot), Drg文字toIx(drg名))
         End Function
 
         Private Function GetOptBot名(k As OptBotDrg) As String
-            Dim opt = k.GetOpt
-            Dim bot = k.GetBot
-            Return Opt名(opt) & Bot名(bot)
+            Return Opt名(k.GetOpt) & Bot名(k.GetBot)
         End Function
         Private Function GetDrg名(k As OptBotDrg) As String
-            Dim drg = k.GetDrg
-            Return Drg名(drg)
+            Return Drg名(k.GetDrg)
         End Function
 
         ''' <summary>
@@ -245,7 +237,6 @@ Module Module呼出
         ''' it is a zero-length array.
         ''' </summary>
         Public Function GetOBDs() As OptBotDrg()
-            Dim cnt = P機能.Count
             Dim ary(P機能.Count - 1) As OptBotDrg
             Dim i = 0
             For Each a As OptBotDrg In P機能.Keys
@@ -279,17 +270,14 @@ Module Module呼出
 
 
         Public Sub Dset(opt As Integer, bot As Integer, drg As Integer, 機能 As S表示と機能)
-            Dim k = tokey(opt, bot, drg)
-            P機能(k) = 機能
+            P機能(tokey(opt, bot, drg)) = 機能
         End Sub
         Public Function Exist(opt As Integer, bot As Integer, drg As Integer) As Boolean
-            Dim k = tokey(opt, bot, drg)
-            Return P機能.ContainsKey(k)
+            Return P機能.ContainsKey(tokey(opt, bot, drg))
         End Function
 
         Public Function GetD(opt As Integer, bot As Integer, drg As Integer) As S表示と機能
-            Dim k = tokey(opt, bot, drg)
-            Return GetD(k)
+            Return GetD(tokey(opt, bot, drg))
         End Function
 
         ''' <summary>
@@ -308,8 +296,7 @@ Module Module呼出
         End Function
 
         Private Function tokey(opt As Integer, bot As Integer, drg As Integer) As OptBotDrg
-            Dim k As New OptBotDrg(opt, bot, drg)
-            Return k
+            Return New OptBotDrg(opt, bot, drg)
         End Function
 
         ''' <summary>
@@ -368,8 +355,7 @@ Module Module呼出
             Dim drg = GetDrg名(obd)
             If drg = "" Then drg = "　"
 
-            Dim h = P機能(obd)
-            Return h.機能記号
+            Return P機能(obd).機能記号
         End Function
 
         Public Function Get行string(k As OptBotDrg) As String

@@ -42,9 +42,9 @@ Module Module実行
         End Try
     End Sub
 
-    Public Function 文法違反(mgs As String) As String
+    Public Function 文法違反(msg As String) As String
         ' Both 文法違反 and 例外停止 go through 中断, so they stop the run as well as log.
-        Return 中断(My.Resources.文法違反 & ": " & mgs)
+        Return 中断(My.Resources.文法違反 & ": " & msg)
     End Function
     Public Function 例外停止(msg As String) As String
         Return 中断(My.Resources.例外停止 & ":" & msg)
@@ -205,9 +205,7 @@ Module Module実行
             For Each line In lines
                 If 集計機.処理指示(line) Then
                     If 集計機.集計した Then
-                        Dim cmdLine As String = 集計機.主文
-                        Dim subLine As String = 集計機.集計結果()
-                        cmdlines.Add(cmdLine)
+                        cmdlines.Add(集計機.主文)
                         sublines.Add(集計機.集計結果)
                     Else
                         ' Leading whitespace is dropped, so indentation is ignored and "'" must be
@@ -245,8 +243,7 @@ Module Module実行
             'コマンド処理-----------------
             If 前半 = "" Then Exit Sub
 
-            Dim sectioned_char As Char = sp.区切記号
-            Select Case sectioned_char
+            Select Case sp.区切記号
                 Case " "c, "　"c
                     コマンド処理(前半.ToLower, 後半, sublines)
                 Case ":"c
@@ -254,7 +251,7 @@ Module Module実行
                 Case ">"c
                     副文呼び出し(前半)
                 Case "_"c
-                    コンンド_処理(前半.ToLower, 後半)
+                    コマンド_処理(前半.ToLower, 後半)
                 Case "="c
                     '代入
                     Dim Value As String
@@ -284,7 +281,7 @@ Module Module実行
             End Select
         End Sub
 
-        Private Sub コンンド_処理(_コマンド As String, 指示文 As String)
+        Private Sub コマンド_処理(_コマンド As String, 指示文 As String)
             Select Case _コマンド
                 Case "setting" : Setting命令(指示文)
                 Case Else
@@ -326,7 +323,7 @@ Module Module実行
                         Case "wait", "w" : 時間待ち(txt1)
                         Case "send", "s" : Do語句貼付(txt1)
                         Case "sendkeys", "sk" : SendKeys処理(txt1)
-                        Case "sendwait", "sw" : SendWaite処理(txt1)
+                        Case "sendwait", "sw" : SendWait処理(txt1)
                         Case "display" : 呼び出し元のウインドゥを配置する(実行hWnd, txt1, txt2, txt3, txt4)
                         Case "monitor" : Monitor(実行hWnd, txt1)
                         Case "target" : ターゲット(txt1)
@@ -634,7 +631,7 @@ Module Module実行
             End Try
         End Sub
 
-        Private Sub SendWaite処理(送信文字列 As String)
+        Private Sub SendWait処理(送信文字列 As String)
             Try
                 SetForegroundWindow(実行hWnd)
                 System.Windows.Forms.SendKeys.SendWait(送信文字列)
@@ -742,7 +739,7 @@ Module Module実行
             ''' </summary>
             Private 固定文字列s As New List(Of String)
             Public Sub New(text As String)
-                Dim 集計機 As Integer = 0
+                Dim 番号 As Integer = 0
                 Dim 位置 As Integer = 0
                 Dim sb As System.Text.StringBuilder = New System.Text.StringBuilder()
                 Do
@@ -758,10 +755,9 @@ Module Module実行
                     If idx < 0 Then
                         idx = text.Length
                     End If
-                    Dim txt As String = text.Substring(位置, idx - 位置)
-                    固定文字列s.Add(txt)
-                    sb.Append("""" & 集計機 & """")
-                    集計機 += 1
+                    固定文字列s.Add(text.Substring(位置, idx - 位置))
+                    sb.Append("""" & 番号 & """")
+                    番号 += 1
                     位置 = idx + 1
                 Loop While 位置 <= text.Length
             End Sub
@@ -783,13 +779,13 @@ Module Module実行
 
             '行読込する度に呼込
             Public Function 処理指示(lin As String) As Boolean
-                Dim txt46 As String = lin.TrimEnd
-                Dim right1 As String = Right(txt46, 1)
+                Dim trimmed As String = lin.TrimEnd
+                Dim right1 As String = Right(trimmed, 1)
 
                 If Not 集計中 Then
                     If right1 = "{" Then
                         集計中 = True
-                        主文 = Left(lin, Len(txt46) - 1).Trim
+                        主文 = Left(lin, Len(trimmed) - 1).Trim
                         集計文.Length = 0
                         括弧レベル = 0
                     Else
@@ -802,7 +798,7 @@ Module Module実行
                             括弧レベル += 1
                         Case "}"
                             If 括弧レベル <= 0 Then
-                                集計文.Append(Left(lin, Len(txt46) - 1))
+                                集計文.Append(Left(lin, Len(trimmed) - 1))
                                 集計中 = False
                                 集計した = True
                                 Return True

@@ -214,8 +214,7 @@ Module Module機能
         Return IO.Path.Combine(SettingsFolder_Base, path)
     End Function
     Public Function Get機能リンク名(ByVal path As String) As String
-        Dim tr = Get拡張子除去Path(path)
-        Dim rr = Get短縮パス(tr)
+        Dim rr = Get短縮パス(Get拡張子除去Path(path))
         ' Drops a trailing ".X", so base\sub\memo.K.utf8 becomes "sub\memo".
         If Mid$(rr, Len(rr) - 1, 1) = "." Then Return B_Left(rr, Len(rr) - 2) Else Return rr
     End Function

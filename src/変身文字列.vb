@@ -8,8 +8,7 @@ Public Class 変身文字列
     ''' </summary>
     Public Function 具体化(変換指定文字列 As String) As String
         If 変換指定文字列 = "" Then Return ""
-        Dim ChgT As New ClassChgText(変換指定文字列)
-        Dim C As ClassChgText = ChgT
+        Dim C As New ClassChgText(変換指定文字列)
         While C.括弧検索()
             Dim str As String = 文法解析(C.括弧内)
             If 中断指示 Then

@@ -14,14 +14,14 @@ Public Class 抽象split
     Sub New(文字列 As String, Optional 区切り記号 As String = ",")
         txt = 文字列
         pe = Len(文字列)
-        Dim bl As Boolean = False
+        Dim 括弧有り As Boolean = False
         p = 1
         If txt = "" Then Exit Sub
         Dim s As Integer = 1
         Do
             ' A trailing delimiter yields a final empty piece, while an empty input yields none.
             If p > pe Then '終わり
-                抽象表現s.Add(bl)
+                抽象表現s.Add(括弧有り)
                 分離単語s.Add(Mid(txt, s, p - s))
                 Exit Do
             End If
@@ -29,14 +29,14 @@ Public Class 抽象split
             ' marked True.
             Select Case Mid(txt, p, 1)
                 Case "["
-                    bl = True
+                    括弧有り = True
                     p += 1
                     ' ToEndKako leaves p on the matching "]", and the step below moves past it.
                     ToEndKako()
                 Case 区切り記号
-                    抽象表現s.Add(bl)
+                    抽象表現s.Add(括弧有り)
                     分離単語s.Add(Mid(txt, s, p - s))
-                    bl = False
+                    括弧有り = False
                     s = p + 1
             End Select
             p += 1 '走査開始
