@@ -43,7 +43,7 @@ Class C_tsvData
         Return ""
     End Function
 
-    Public Function Serch行index(ByVal 検索文字列 As String, ByVal 列 As Integer) As Integer
+    Public Function Search行index(ByVal 検索文字列 As String, ByVal 列 As Integer) As Integer
         For r As Integer = 0 To 行s.Length - 1
             If 行s(r).Count > 列 Then
                 If 行s(r)(列) = 検索文字列 Then
@@ -54,7 +54,7 @@ Class C_tsvData
         Return -1
     End Function
 
-    Public Function Serch列index(ByVal 検索文字列 As String, ByVal 行 As Integer) As Integer
+    Public Function Search列index(ByVal 検索文字列 As String, ByVal 行 As Integer) As Integer
         For c As Integer = 0 To 行s(行).Count - 1
             If 行s(行)(c) = 検索文字列 Then
                 Return c

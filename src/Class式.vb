@@ -525,9 +525,9 @@ Public Class Class式
         Else
             Dim key As String = 文字列式解析(指定)
             If is行 Then
-                Return tsvd.Serch行index(key, 0)
+                Return tsvd.Search行index(key, 0)
             End If
-            Return tsvd.Serch列index(key, 0)
+            Return tsvd.Search列index(key, 0)
         End If
     End Function
 

@@ -601,7 +601,7 @@ Public Class Formランチャ
             Dim fn As New List(Of String)
             LDirNames.Clear()
             For Each d In d1
-                If (IsNomalFile(d) = True) Then
+                If (IsNormalFile(d) = True) Then
                     Dim dirname = Path.GetFileName(d)
                     LDirNames.Add(dirname)
                     fn.Add(dirname)
@@ -613,7 +613,7 @@ Public Class Formランチャ
                 If B_Left(filename, 1) = "!" Then
                     If Path.GetExtension(filename).ToLower = ".png" Then IsExistPngIcon = True
                 Else
-                    If (IsNomalFile(f) = True) Then fn.Add(filename)
+                    If (IsNormalFile(f) = True) Then fn.Add(filename)
                 End If
             Next
             Set_filenames(fn)
@@ -686,7 +686,7 @@ Public Class Formランチャ
         Return -1
     End Function
 
-    Private Function IsNomalFile(path As String) As Boolean
+    Private Function IsNormalFile(path As String) As Boolean
         If path = "" Then Return False
         ' Names starting with "!" are settings and icon files.
         If B_Left(IO.Path.GetFileName(path), 1) = "!" Then Return False
@@ -766,7 +766,7 @@ Public Class Formランチャ
                         End If
                     Case Else
                         If IsNothing(menuImage) Then
-                            menuImage = GetElseIconImag(file)
+                            menuImage = GetElseIconImage(file)
                         End If
                 End Select
             End If
@@ -789,7 +789,7 @@ Public Class Formランチャ
     ''' Falls back to bundled images when the file is missing or its icon cannot be read; gives
     ''' Nothing if the thumbnail fails.
     ''' </summary>
-    Private Function GetElseIconImag(file As String) As Image
+    Private Function GetElseIconImage(file As String) As Image
         Dim b1 As Bitmap
         Try
             Dim filepath = GetFilePath(file)
@@ -822,7 +822,7 @@ Public Class Formランチャ
             bmp = New Bitmap(GetFilePath(file))
         Catch ex As Exception
             ' A damaged image gets the fallback icon, and the other items are still placed.
-            Return GetElseIconImag(file)
+            Return GetElseIconImage(file)
         End Try
         Dim w As Integer = bmp.Width
         Dim h As Integer = bmp.Height
@@ -1497,7 +1497,7 @@ Public Class Formランチャ
             Case Else
                 If Isリンク機能(kino) Then
                     kino = "F"
-                    s = Get正式バス(s)
+                    s = Get正式パス(s)
                 End If
         End Select
         機能指定実行(kino, s, ランチャ_hWnd, cf.名前)
@@ -2022,7 +2022,7 @@ Public Class Formランチャ
         End If
         If フォルダへ Then newfile = Path.Combine(ドロップ先file, newfile)
         If e.Data.GetDataPresent("UniformResourceLocator") Then
-            newfile = DragDromSubURL(If(フォルダへ, GetFilePath(ドロップ先file), ランチャフォルダ), e)
+            newfile = DragDropSubURL(If(フォルダへ, GetFilePath(ドロップ先file), ランチャフォルダ), e)
         Else
             newfile = DragDropSub(DropedPath, newfile, e.Effect)
             If Is画像拡張子(DropedPath) Then PngIconCopy(DropedPath, GetIconFilePath(newfile), ボタンiconSize)
@@ -2082,7 +2082,7 @@ Public Class Formランチャ
     ''' after it the name. Otherwise the name comes from the "FileGroupDescriptor" stream, read up
     ''' to the first zero byte and decoded as Shift_JIS, with a trailing ".url" removed.
     ''' </summary>
-    Public Function DragDromSubURL(作成フォルダ As String, e As System.Windows.Forms.DragEventArgs) As String
+    Public Function DragDropSubURL(作成フォルダ As String, e As System.Windows.Forms.DragEventArgs) As String
         Dim nam As String
         Try
             Dim UrlAddress As String = e.Data.GetData(DataFormats.Text).ToString()
@@ -2124,7 +2124,7 @@ Public Class Formランチャ
             URLショートカットの作成(newFile, UrlAddress)
             nam = Path.GetFileName(newFile)
         Catch ex As Exception
-            BeepMsg(ex.Message, "DragDromSubURL")
+            BeepMsg(ex.Message, "DragDropSubURL")
             Return ""
         End Try
         Return (nam)
@@ -2208,7 +2208,7 @@ Public Class Formランチャ
                         設定登録_メニュー(path)
                     Case Else
                         If Isリンク機能(cf.機能記号) Then
-                            Dim s = Get正式バス(TextReadUtf8(path))
+                            Dim s = Get正式パス(TextReadUtf8(path))
                             File編集(s)
                         End If
                 End Select

@@ -710,7 +710,7 @@ Public Class Form入力
                     Case "radiobutton"
                         値 = GetValueOfRadioButton(ctrl)
                     Case "checkbox"
-                        値 = GetValueOfChekBox(ctrl, 項目)
+                        値 = GetValueOfCheckBox(ctrl, 項目)
                     Case Else
                         値 = ctrl.Text
                 End Select
@@ -831,7 +831,7 @@ Public Class Form入力
         Next
     End Sub
 
-    Private Function GetValueOfChekBox(cnt As Control, 項目 As C_項目) As String
+    Private Function GetValueOfCheckBox(cnt As Control, 項目 As C_項目) As String
         Dim checkBox As CheckBox = CType(cnt, CheckBox)
         If checkBox.Checked Then
             Return checkBox.Text

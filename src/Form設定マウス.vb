@@ -368,7 +368,7 @@ Public Class Form設定マウス
         Else
             DA.追加(obd, r.S表示と機能)
             ' As 設定登録 does, a gesture entry gets the plain entry of its button and modifiers.
-            If obd.GetDrg > 0 AndAlso Not DA.Exist(obd.GetOpt, obd.GetBot, 0) Then DA.SeKeyData(obd.GetOpt, obd.GetBot, 0, "", "", "")
+            If obd.GetDrg > 0 AndAlso Not DA.Exist(obd.GetOpt, obd.GetBot, 0) Then DA.SetKeyData(obd.GetOpt, obd.GetBot, 0, "", "", "")
             定義済リスト表示()
         End If
     End Sub
@@ -448,7 +448,7 @@ Public Class Form設定マウス
         ' empty one is created if it is missing.
         If drg > 0 Then
             If Not DA.Exist(opt, bot, 0) Then
-                DA.SeKeyData(opt, bot, 0, "", "", "")
+                DA.SetKeyData(opt, bot, 0, "", "", "")
             End If
         End If
 
@@ -731,7 +731,7 @@ Public Class Form設定マウス
         Dim inpath As String = ""
         Dim str As String = TextBox機能設定.Text
         If str <> "" Then
-            inpath = Get正式バス(str)
+            inpath = Get正式パス(str)
         End If
 
         inpath = InputFilePath(inpath)

@@ -52,7 +52,7 @@ Module Moduleキーマウス
     Public Sub Key命令処理(キー文字列 As String, hWnd As IntPtr)
         SetForegroundWindow(hWnd)
         For Each キー名 As String In キー文字列.Split({" "c, vbTab(0), vbCr(0), vbLf(0)}, StringSplitOptions.RemoveEmptyEntries)
-            SedKeyInputs(キー名)
+            SendKeyInputs(キー名)
         Next
     End Sub
 
@@ -61,7 +61,7 @@ Module Moduleキーマウス
     ''' the modifiers go down, the key goes down and up, the modifiers go up. Names are read in
     ''' any case; an unknown key name sends nothing.
     ''' </summary>
-    Public Sub SedKeyInputs(キー名 As String)
+    Public Sub SendKeyInputs(キー名 As String)
         Dim 部分 As String() = キー名.Split("+"c)
         Dim 素キー As String = 部分(部分.Length - 1)
         Dim シフト類 As New List(Of Byte)

@@ -15,7 +15,7 @@ Module Moduleマウスイベント
     Public PBK_機能記号 As String = ""
     Public PBK_機能文字列 As String = ""
     Public PBK_表示 As String = ""
-    Public PBK_IsDisktop As Boolean = False
+    Public PBK_IsDesktop As Boolean = False
     Public ランチャ_hWnd As IntPtr
 
 
@@ -213,7 +213,7 @@ Module Moduleマウスイベント
             Pname = ProcessNameを取得する(hwnd1)
             ClassName = GetClassName(hwnd1)
             ' Any window of class SysListView32 sets this flag.
-            PBK_IsDisktop = (ClassName = "SysListView32")
+            PBK_IsDesktop = (ClassName = "SysListView32")
             Dim root As IntPtr = GetAncestor(hwnd1, Win32API.GA_ROOT)
 
             ' The title comes from the child window under the pointer, not from the root.

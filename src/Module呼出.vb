@@ -375,7 +375,7 @@ Module Module呼出
             P機能(obd) = hk
         End Sub
 
-        Public Sub SeKeyData(opt As Integer, bot As Integer, drg As Integer, 表示 As String, 機能記号 As String, 機能文字列 As String)
+        Public Sub SetKeyData(opt As Integer, bot As Integer, drg As Integer, 表示 As String, 機能記号 As String, 機能文字列 As String)
             Dim obd = tokey(opt, bot, drg)
             Dim hk As S表示と機能
             hk.機能記号 = 機能記号

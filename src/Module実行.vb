@@ -8,11 +8,11 @@ Module Module実行
         ' The last character of 機能記号 becomes part of the file name, and the result runs as a .utf8
         ' script.
         If Isリンク機能(機能記号) Then
-            機能文字列 = Get正式バス(機能文字列 & "." & Right(機能記号, 1) & ".utf8")
+            機能文字列 = Get正式パス(機能文字列 & "." & Right(機能記号, 1) & ".utf8")
             機能記号 = "F"
         Else
             If 機能記号 = "F" Then
-                機能文字列 = Get正式バス(機能文字列)
+                機能文字列 = Get正式パス(機能文字列)
             End If
         End If
 
@@ -163,7 +163,7 @@ Module Module実行
             SetForegroundWindow(実行hWnd)
             ' Events run, so the request that makes the program the clipboard's owner goes out first.
             待つ(5)
-            SedKeyInputs("CTRL+V")
+            SendKeyInputs("CTRL+V")
             ' The wait lets the target read the clipboard before the old text is put back. Events run
             ' meanwhile: under X the clipboard's owner answers the target's request from its own loop.
             待つ(100)

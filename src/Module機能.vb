@@ -207,7 +207,7 @@ Module Module機能
         ' "C:\S\a.K" becomes "a.K".
         If B_Left(path, base_level) = SettingsFolder_Base Then Return Mid$(path, base_level + 2) Else Return path
     End Function
-    Public Function Get正式バス(ByVal path As String) As String
+    Public Function Get正式パス(ByVal path As String) As String
         ' A path with a drive letter is returned unchanged. Any other path is joined under the
         ' settings folder.
         If Mid$(path, 2, 2) = ":\" Then Return path

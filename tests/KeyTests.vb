@@ -54,7 +54,7 @@ Public Class KeyTests
     Public Sub 修飾キーと方向のある行は同じ組と文に読み戻る()
         Dim kb As New アプリ別機能
         Dim obd As New OptBotDrg(3, 2, 6)
-        kb.SeKeyData(3, 2, 6, "表示", "E", "a=1" & vbCrLf & "b" & vbTab & "c")
+        kb.SetKeyData(3, 2, 6, "表示", "E", "a=1" & vbCrLf & "b" & vbTab & "c")
         Dim line = kb.To行string(obd)
         Assert.Equal("Shift+Ctrl+左" & vbTab & "◢" & vbTab & "表示" & vbTab & "E a=1⏎" & ChrW(31) & "b⇨" & ChrW(31) & "c" & vbCrLf, line)
 
